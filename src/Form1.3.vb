@@ -244,18 +244,7 @@ Partial Public Class Form1
                 ' A memo is not started; its picture, kept relative to the pict folder, opens in a
                 ' dialog if the file exists.
                 If shurui = ClassMainData.fileShurui.memo Then
-                    Dim picname As String
-                    picname = g_mainobject.getPict(data)
-                    If picname <> "" Then
-                        picname = My.Application.Info.DirectoryPath & "\pict\" & picname
-                        If My.Computer.FileSystem.FileExists(picname) Then
-                            Dim bigpic As New FormBigPic
-                            With bigpic
-                                .f_path = picname
-                                .ShowDialog()
-                            End With
-                        End If
-                    End If
+                    m_bigPic(data)
                 Else
                     System.Diagnostics.Process.Start(data)
                 End If
@@ -394,6 +383,86 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Shows the item's picture, kept relative to the pict folder, in a dialog if the file exists.
+    ''' </summary>
+    Private Sub m_bigPic(ByVal _path As String)
+        Dim picname As String
+        picname = g_mainobject.getPict(_path)
+        If picname <> "" Then
+            picname = My.Application.Info.DirectoryPath & "\pict\" & picname
+            If My.Computer.FileSystem.FileExists(picname) Then
+                Dim bigpic As New FormBigPic
+                With bigpic
+                    .f_path = picname
+                    .ShowDialog()
+                End With
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The list's menu shows the right-clicked item's picture, the detail picture the shown item's.
+    ''' </summary>
+    Private Sub ToolStripMenuItemGazouFull_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemGazouFull.Click, PictureBoxImage.Click
+        Dim path As String = TextBoxPath.Text
+        If sender Is ToolStripMenuItemGazouFull Then
+            If m_lastSelectItem Is Nothing Then
+                Exit Sub
+            End If
+            path = m_lastSelectItem.SubItems(1).Text
+        End If
+        m_bigPic(path)
+    End Sub
+
+    ''' <summary>
+    ''' A single selection, by mouse or keyboard, shows its details as a click does.
+    ''' </summary>
+    Private Sub ListViewView_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListViewView.SelectedIndexChanged
+        If ListViewView.SelectedItems.Count = 1 Then
+            m_lastSelectItem = ListViewView.SelectedItems(0)
+            m_infoSet(m_lastSelectItem.SubItems(1).Text)
+        End If
+    End Sub
+
+    Private Sub TextBoxTitle_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxTitle.Leave, TextBoxComent.Leave
+        m_dataUpdate()
+    End Sub
+
+    Private Sub ファイルFToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ファイルFToolStripMenuItem.Click, ToolStripButtonFileEntry.Click
+        Dim ofd As New OpenFileDialog
+        If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            m_entry(ofd.FileName, "")
+        End If
+    End Sub
+
+    Private Sub フォルダDToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles フォルダDToolStripMenuItem.Click, ToolStripButtonFolderEntry.Click
+        Dim fbd As New FolderBrowserDialog
+        If fbd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            m_entry(fbd.SelectedPath, "")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' FormEntry tells a URL, a mail address and other text apart.
+    ''' </summary>
+    Private Sub URLUToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles URLUToolStripMenuItem.Click, ToolStripButtonURLEntry.Click
+        Dim dialog As New DialogUrl
+        If dialog.ShowDialog() = Windows.Forms.DialogResult.OK And dialog.TextBoxURL.Text <> "" Then
+            m_entry(dialog.TextBoxURL.Text, "")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The name given becomes the item's title; FormEntry numbers its path アイテムN.
+    ''' </summary>
+    Private Sub ToolStripMenuItemMono_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemMono.Click, ToolStripButtonmonoEntry.Click
+        Dim name As String = InputBox("物品の名前を入力してください。", "物品の登録")
+        If name <> "" Then
+            m_entry(name, "")
+        End If
+    End Sub
+
     Private Sub m_entry(ByVal _path As String, ByVal _title As String)
         Dim formnew As New FormEntry
         With formnew
@@ -470,6 +539,20 @@ Partial Public Class Form1
         m_listviewIni()
         ' The tree needs g_tagObject, so it is built only after the loads above.
         m_treeKeywordUpdate()
+    End Sub
+
+    ''' <summary>
+    ''' The three mode items set display modes 0, 1 and 2 in their menu order.
+    ''' </summary>
+    Private Sub ツールバーフルTToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ツールバーフルTToolStripMenuItem.Click, ツールバーコンパクトToolStripMenuItem.Click, リストビューフルFToolStripMenuItem.Click
+        Dim modes() As ToolStripItem = {ツールバーフルTToolStripMenuItem, ツールバーコンパクトToolStripMenuItem, リストビューフルFToolStripMenuItem}
+        My.Settings.hyoujiMode = Array.IndexOf(modes, sender)
+        m_hyoujiMode()
+    End Sub
+
+    Private Sub ToolStripMenuItemTopmost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemTopmost.Click
+        My.Settings.isTop = Not My.Settings.isTop
+        m_topmost()
     End Sub
 
     Private Sub m_hyoujiMode()

@@ -36,6 +36,20 @@ Partial Public Class Form1
 
 
     End Sub
+    ''' <summary>
+    ''' Group items set groups 0 to 3, thumbnail items 0 and 1, in their menu order.
+    ''' </summary>
+    Private Sub なしToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles なしToolStripMenuItem.Click, 登録日ごとToolStripMenuItem.Click, 購買日ごとToolStripMenuItem.Click, アクセス日ごとToolStripMenuItem.Click, アイコン表示ToolStripMenuItem.Click, サムネイル表示ToolStripMenuItem.Click
+        Dim groups() As ToolStripItem = {なしToolStripMenuItem, 登録日ごとToolStripMenuItem, 購買日ごとToolStripMenuItem, アクセス日ごとToolStripMenuItem}
+        Dim thumbnails() As ToolStripItem = {アイコン表示ToolStripMenuItem, サムネイル表示ToolStripMenuItem}
+        If Array.IndexOf(groups, sender) > -1 Then
+            My.Settings.group = Array.IndexOf(groups, sender)
+        Else
+            My.Settings.thumbnail = Array.IndexOf(thumbnails, sender)
+        End If
+        m_listviewIni()
+    End Sub
+
     Private Sub m_listAll()
         Dim _dic As New Dictionary(Of String, ClassMainData.mainData)
         For Each kvp As KeyValuePair(Of String, ClassMainData.mainData) In g_mainobject.getAllList()

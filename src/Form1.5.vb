@@ -637,5 +637,46 @@ Partial Public Class Form1
       m_保存(path)
    End Sub
 
+   ''' <summary>
+   ''' Opens the place that holds the item: a file's or folder's containing folder, or a URL's
+   ''' site top. Other kinds have no such place.
+   ''' </summary>
+   Private Sub m_保存(ByVal _path As String)
+      Try
+         Dim target As String = ""
+         Select Case g_mainobject.getShurui(_path)
+            Case ClassMainData.fileShurui.file, ClassMainData.fileShurui.folder
+               target = System.IO.Path.GetDirectoryName(_path)
+            Case ClassMainData.fileShurui.url
+               target = g_getUrlHome(_path)
+         End Select
+         If target <> "" Then
+            System.Diagnostics.Process.Start(target)
+         End If
+      Catch ex As Exception
+         MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
+      End Try
+   End Sub
+
+   Private Sub 削除DToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 削除DToolStripMenuItem.Click
+      If m_lastSelectItem Is Nothing = True Then
+         Exit Sub
+      End If
+      m_削除(m_lastSelectItem.SubItems(1).Text)
+   End Sub
+
+   Private Sub m_削除(ByVal _path As String)
+      Dim msg As String = "「" & g_mainobject.getObject(_path).title & "」を削除します。よろしいですか？"
+      If MsgBox(msg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "アイテムの削除") = MsgBoxResult.Yes Then
+         g_mainobject.deleteData(_path)
+         m_filter()
+      End If
+   End Sub
+
+   Private Sub m_topmost()
+      TopMost = My.Settings.isTop
+      ToolStripMenuItemTopmost.Checked = My.Settings.isTop
+   End Sub
 
 End Class
+

@@ -35,7 +35,7 @@ Partial Public Class Form1
             Me.キーワードタグの新規作成ToolStripMenuItem.Enabled = True
             'contextmenuの処理
 
-            If m_cutTagno = 0 Then
+            If m_cutTagno = -1 Then
                 Me.張り付けVToolStripMenuItem.Enabled = False
             Else
                 '張り付けできる場所を判定
@@ -212,7 +212,7 @@ Partial Public Class Form1
     ''' once for all. With one or none selected, the path box is used without asking. The tag list
     ''' always refreshes for the path box.
     ''' </summary>
-    Private Sub 割当ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 割当ToolStripMenuItem1.Click
+    Private Sub 割当ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 割当ToolStripMenuItem1.Click, TreeViewKeyword.DoubleClick
         Try
             Dim tagNo As Integer = CInt(m_lastSelectTag.Tag.ToString.Substring(1))
             If Me.ListViewView.SelectedItems.Count > 1 Then
@@ -272,7 +272,7 @@ Partial Public Class Form1
 
             'タグの種類：キーワードタグ、フォルダの切り替えを行う。
             g_tagObject.shuruiChange(tagno)
-            m_joukenToolmenuReset()
+            m_joukenSet()
             m_treeKeywordUpdate()
             m_wariateTaglistUpdate(TextBoxPath.Text)
         End If
@@ -283,6 +283,108 @@ Partial Public Class Form1
         For Each i As ListViewItem In Me.ListViewView.Items
             i.Selected = True
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Only the id is kept; nothing moves until paste.
+    ''' </summary>
+    Private Sub 切り取りVToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 切り取りVToolStripMenuItem.Click
+        m_cutTagno = CInt(m_lastSelectTag.Tag.ToString.Substring(1))
+    End Sub
+
+    ''' <summary>
+    ''' The cut tag goes under the right-clicked folder, or to the top level on blank space.
+    ''' </summary>
+    Private Sub 張り付けVToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 張り付けVToolStripMenuItem.Click
+        Try
+            Dim targetTagNo As Integer = 0
+            If m_lastSelectTag IsNot Nothing Then
+                targetTagNo = CInt(m_lastSelectTag.Tag.ToString.Substring(1))
+            End If
+            g_tagObject.parentNoChange(m_cutTagno, targetTagNo)
+            m_treeKeywordUpdate()
+            m_joukenSet()
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' An empty or cancelled label keeps the old name, and so does a refused rename.
+    ''' </summary>
+    Private Sub TreeViewKeyword_AfterLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.NodeLabelEditEventArgs) Handles TreeViewKeyword.AfterLabelEdit
+        If e.Label = "" Then
+            e.CancelEdit = True
+        Else
+            Try
+                If g_tagObject.reName(CInt(e.Node.Tag.ToString.Substring(1)), e.Label) = False Then
+                    e.CancelEdit = True
+                End If
+            Catch ex As Exception
+                e.CancelEdit = True
+            End Try
+        End If
+        TreeViewKeyword.LabelEdit = False
+        m_joukenSet()
+    End Sub
+
+    ''' <summary>
+    ''' A tag chosen by mouse or keyboard becomes condition 1. The right-click menu selects its
+    ''' node in code, which leaves the list and its selection as they are.
+    ''' </summary>
+    Private Sub TreeViewKeyword_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewKeyword.AfterSelect
+        If e.Action = TreeViewAction.ByMouse Or e.Action = TreeViewAction.ByKeyboard Then
+            m_jouken1 = CInt(e.Node.Tag.ToString.Substring(1))
+            ToolStripComboBox1.Text = e.Node.Text
+            If e.Node.Tag.ToString.Substring(0, 1) = "f" Then
+                ToolStripComboBox1.Image = My.Resources.tagfolder.ToBitmap
+            Else
+                ToolStripComboBox1.Image = My.Resources.tag.ToBitmap
+            End If
+            m_filter()
+        End If
+    End Sub
+
+    Private Sub ToolStripMenuItemKeywordtagEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemKeywordtagEdit.Click
+        Dim seiri As New FormKeywordSeiri
+        seiri._entryMode = False
+        seiri.ShowDialog()
+        m_treeKeywordUpdate()
+        m_joukenSet()
+    End Sub
+
+    Private Sub ToolStripDropDownButtonMenu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripDropDownButtonMenu.Click, ToolStripDropDownButtonMenu.MouseHover, ToolStripComboBox1.MouseHover, ToolStripComboBox2.Click, ToolStripComboBox2.MouseHover, ToolStripDropDownButtonList.MouseHover, ToolStripDropDownButtonThumbnail.Click
+        CType(sender, ToolStripDropDownButton).ShowDropDown()
+    End Sub
+
+    Private Sub ToolStripTextBoxSearch_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBoxSearch.MouseHover
+        ToolStripTextBoxSearch.Focus()
+    End Sub
+
+    Private Sub Form1_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseHover
+        Activate()
+    End Sub
+
+    Private Sub バージョン情報VToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles バージョン情報VToolStripMenuItem.Click
+        MsgBox(My.Application.Info.Title & "　バージョン " & My.Application.Info.Version.ToString, MsgBoxStyle.Information, "バージョン情報")
+    End Sub
+
+    ''' <summary>
+    ''' The build copies README.md beside the program; it opens as the open commands open items.
+    ''' </summary>
+    Private Sub ヘルプF1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ヘルプF1ToolStripMenuItem.Click
+        Try
+            System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & System.IO.Path.DirectorySeparatorChar & "README.md")
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Closing the main window saves the data (Form1_FormClosing).
+    ''' </summary>
+    Private Sub 終了XToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 終了XToolStripMenuItem.Click, ToolStripMenuItemEnd.Click
+        Close()
     End Sub
 
     Private Sub ToolStripTextBoxSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBoxSearch.Click
