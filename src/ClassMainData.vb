@@ -455,6 +455,7 @@ Public Class ClassMainData
                             line.keyword = x.keyword
                             line.shurui = x.shurui
                             line.coment = x.coment
+                            line.index = x.index
                             line.lastAccessDatetime = x.lastAccessDatetime
                             line.entryDate = x.entryDate
                             line.buyDate = x.buyDate
