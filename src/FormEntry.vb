@@ -58,6 +58,7 @@ Public Class FormEntry
                         fileinfo = m_fileInfo(_path)
                         _title = Path.GetFileNameWithoutExtension(_path)
                         _coment = fileinfo.coment
+                        TextBoxComent.Text = _coment
                     End If
                     shurui = fileShurui.file
                 ElseIf Directory.Exists(_path) Then

@@ -12,7 +12,7 @@ Imports System.Xml.Serialization
 Public Module Ui
     Private ReadOnly m_work As New System.Collections.Concurrent.BlockingCollection(Of Action)
     Private m_thread As Thread
-    Private ReadOnly m_answers As New Queue(Of Func(Of Form, Boolean))
+    Private ReadOnly m_answers As New List(Of Func(Of Form, Boolean))
     Private ReadOnly m_handled As New List(Of Form)
     Public ReadOnly Shown As New List(Of String)
 
@@ -33,6 +33,9 @@ Public Module Ui
                        Catch ex As Exception
                            failure = ex
                        End Try
+                       For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                           f.Dispose()
+                       Next
                        done.Set()
                    End Sub)
         If Not done.Wait(TimeSpan.FromMinutes(2)) Then
@@ -56,7 +59,7 @@ Public Module Ui
     ''' The answer returns False while the dialog is not ready for it; it is tried again later.
     ''' </summary>
     Public Sub Answer(ByVal _answer As Func(Of Form, Boolean))
-        m_answers.Enqueue(_answer)
+        m_answers.Add(_answer)
     End Sub
 
     ''' <summary>
@@ -86,13 +89,14 @@ Public Module Ui
             Shown.Add(title)
             dialog.BeginInvoke(Sub() dialog.DialogResult = DialogResult.Cancel)
         Else
-            Dim answer As Func(Of Form, Boolean) = m_answers.Peek()
+            Dim answer As Func(Of Form, Boolean) = m_answers(0)
+            m_answers.RemoveAt(0)
             m_handled.Add(dialog)
             dialog.BeginInvoke(Sub()
                                    If answer(dialog) Then
-                                       m_answers.Dequeue()
                                        Shown.Add(title)
                                    Else
+                                       m_answers.Insert(0, answer)
                                        m_handled.Remove(dialog)
                                    End If
                                End Sub)

@@ -1,0 +1,162 @@
+Public Class FormEntryTests
+
+    ''' <summary>
+    ''' An empty scratch folder for the files the tests register.
+    ''' </summary>
+    Private Shared Function Scratch() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "FormEntryTests")
+        If Directory.Exists(dir) Then
+            Directory.Delete(dir, True)
+        End If
+        Return Directory.CreateDirectory(dir).FullName
+    End Function
+
+    ''' <summary>
+    ''' Answers the next FormEntry by noting "kind|title|path|comment" as it shows them, then OK.
+    ''' </summary>
+    Private Shared Sub Note(ByVal _seen As List(Of String), Optional ByVal _ready As Func(Of FormEntry, Boolean) = Nothing)
+        AnswerEntry(Sub(e)
+                        _seen.Add(String.Join("|", e.LabelShurui.Text, e.TextBoxTitle.Text, e.TextBoxPath.Text, e.TextBoxComent.Text))
+                        e.ButtonOK.PerformClick()
+                    End Sub, _ready)
+    End Sub
+
+    <Fact>
+    Public Sub DropRegistersFileFolderMailAndMemoAndRefusesAnEmptyPath()
+        Ui.Run(Sub()
+                   Data.Fresh()
+                   File.WriteAllText(Data.Folder & "\itemno.ini", "4")
+                   Dim dir As String = Scratch()
+                   Dim doc As String = Path.Combine(dir, "報告書.txt")
+                   File.WriteAllText(doc, "x")
+                   Dim box As String = Directory.CreateDirectory(Path.Combine(dir, "資料箱")).FullName
+                   Dim exe As String = GetType(Form1).Assembly.Location
+                   Dim main As Form1 = Data.ShowMain()
+                   Dim seen As New List(Of String)
+                   Note(seen)
+                   Drop(main, New DataObject(DataFormats.FileDrop, {doc}))
+                   Note(seen)
+                   Drop(main, New DataObject(DataFormats.FileDrop, {box}))
+                   Note(seen)
+                   Drop(main, New DataObject("taro@example.com"))
+                   Note(seen)
+                   Drop(main, New DataObject("ノートパソコン"))
+                   ' Only a file given with no title (the ファイル menu) reads its version info.
+                   AnswerFile(exe)
+                   Note(seen)
+                   main.ファイルFToolStripMenuItem.PerformClick()
+                   Assert.Equal({"ファイル|報告書|" & doc & "|", "フォルダ|資料箱|" & box & "|", "メール|taro@example|taro@example.com|",
+                                 "物品|ノートパソコン|アイテム5|", "ファイル|part|" & exe & "|タグランチャー"}, seen)
+                   Dim saved As New ClassMainData(Data.Folder)
+                   Assert.Equal({"file 報告書", "folder 資料箱", "mail taro@example", "memo ノートパソコン", "file part タグランチャー"},
+                                {doc, box, "taro@example.com", "アイテム5", exe}.Select(Function(p) Trim(saved.getShurui(p).ToString() & " " & saved.getObject(p).title & " " & saved.getObject(p).coment)))
+                   Assert.Equal("5", File.ReadAllText(Data.Folder & "\itemno.ini"))
+
+                   Dim stayed As Boolean
+                   AnswerEntry(Sub(e)
+                                   e.TextBoxPath.Text = ""
+                                   e.ButtonOK.PerformClick()
+                                   stayed = e.Visible
+                                   e.ButtonCancel.PerformClick()
+                               End Sub)
+                   Ui.Answer(DialogResult.OK)
+                   Drop(main, New DataObject(DataFormats.FileDrop, {doc}))
+                   Assert.True(stayed)
+                   Assert.Contains("エラー: パスが入力されていません", Ui.Shown)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DropUrlFetchesShiftJisTitleDescriptionAndIcon()
+        Ui.Run(Sub()
+                   Data.Fresh()
+                   Dim icon As Byte() = {0, 0, 1, 0, 7, 7}
+                   Dim page As String = "<html><head><title>日本語のページ</title>" & vbLf &
+                       "<meta name=""description"" content=""説明文です"">" & vbLf &
+                       "<link rel=""shortcut icon"" href=""/site.ico""></head></html>"
+                   Dim pages As New Dictionary(Of String, Byte()) From {{"/", Text.Encoding.GetEncoding("shift_jis").GetBytes(page)}, {"/site.ico", icon}}
+                   Using site As New TestSite(pages)
+                       File.Delete(g_saveIcon(site.Url))
+                       Dim main As Form1 = Data.ShowMain()
+                       Dim seen As New List(Of String)
+                       Note(seen, Function(e) Not e.BackgroundWorkerHtml.IsBusy)
+                       Drop(main, New DataObject(site.Url))
+                       Assert.Equal({"URL|日本語のページ|" & site.Url & "|説明文です"}, seen)
+                       Assert.Equal(icon, File.ReadAllBytes(g_saveIcon(site.Url)))
+                       Dim saved As ClassMainData.mainData = New ClassMainData(Data.Folder).getObject(site.Url)
+                       Assert.Equal({"url", "日本語のページ", "説明文です"}, {saved.shurui.ToString(), saved.title, saved.coment})
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PictureLoadedIsCopiedShownAgainAndDeleted()
+        Ui.Run(Sub()
+                   Data.Fresh()
+                   Dim jpg As String = Path.Combine(Scratch(), "photo.jpg")
+                   Using picture As New System.Drawing.Bitmap(4, 4)
+                       picture.Save(jpg, System.Drawing.Imaging.ImageFormat.Jpeg)
+                   End Using
+                   Dim stored As String = Data.Folder & "\pict\photo.jpg"
+                   File.Delete(stored)
+                   Dim main As Form1 = Data.ShowMain()
+                   AnswerEntry(Sub(e)
+                                   e.ToolStripButtonFileLoad.PerformClick()
+                                   e.ButtonOK.PerformClick()
+                               End Sub)
+                   AnswerFile(jpg)
+                   Drop(main, New DataObject("カメラ"))
+                   Assert.Equal(File.ReadAllBytes(jpg), File.ReadAllBytes(stored))
+                   Assert.Equal(Path.GetFileName(stored), New ClassMainData(Data.Folder).getPict("アイテム1"))
+
+                   Dim shown As New List(Of Boolean)
+                   AnswerEntry(Sub(e)
+                                   shown.Add(e.PictureBoxView.Image IsNot Nothing)
+                                   e.ToolStripButtonPictDelete.PerformClick()
+                                   shown.Add(e.PictureBoxView.Image IsNot Nothing)
+                                   e.ButtonOK.PerformClick()
+                               End Sub)
+                   Ui.Answer(DialogResult.Yes)
+                   Drop(main, New DataObject("アイテム1"))
+                   ' Under Mono "\" is no separator: the stored name keeps "<folder>\pict\", so the
+                   ' picture is not found again there (a host limit); elsewhere it is shown.
+                   Assert.True(shown(0) OrElse Path.DirectorySeparatorChar = "/"c)
+                   Assert.False(shown(1))
+                   Assert.Equal("", New ClassMainData(Data.Folder).getPict("アイテム1"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AddTagAssignsByMenuAndDoubleClickAndUnassigns()
+        Ui.Run(Sub()
+                   Dim box As String = Directory.CreateDirectory(Path.Combine(Scratch(), "資料箱")).FullName
+                   Data.Fresh({Data.Tag(1, "本"), Data.Tag(2, "写真"), Data.Tag(3, "旅行")},
+                              {Data.Item(box, "資料箱", ClassMainData.fileShurui.folder, "_3_")})
+                   Dim main As Form1 = Data.ShowMain()
+                   Dim listed As String() = Nothing
+                   AnswerEntry(Sub(e)
+                                   e.ToolStripButtonAddTag.PerformClick()
+                                   listed = e.ListViewKeyword.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray()
+                                   e.ButtonOK.PerformClick()
+                               End Sub)
+                   Ui.Answer(Function(f)
+                                 Dim k As FormKeywordSeiri = CType(f, FormKeywordSeiri)
+                                 Dim tree As TreeView = k.TreeViewKeyword
+                                 Dim node As Func(Of String, System.Drawing.Rectangle) = Function(t) tree.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = t).Bounds
+                                 Press(k, "TreeViewKeyword_MouseDown", tree, node("本"), MouseButtons.Right)
+                                 k.割当ToolStripMenuItem1.PerformClick()
+                                 Press(k, "TreeViewKeyword_MouseDown", tree, node("写真"), MouseButtons.Left)
+                                 Handler(k, "TreeViewKeyword_DoubleClick", tree, EventArgs.Empty)
+                                 Dim trip As ListViewItem = k.ListViewKeyword.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "旅行")
+                                 Press(k, "ListViewKeyword_MouseDown", k.ListViewKeyword, trip.Bounds, MouseButtons.Right)
+                                 k.削除DToolStripMenuItem.PerformClick()
+                                 k.ButtonOk.PerformClick()
+                                 Return True
+                             End Function)
+                   Drop(main, New DataObject(DataFormats.FileDrop, {box}))
+                   Assert.Equal({"本", "写真"}, listed)
+                   Assert.Equal("_1__2_", New ClassMainData(Data.Folder).getTag(box))
+               End Sub)
+    End Sub
+
+End Class
