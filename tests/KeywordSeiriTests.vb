@@ -1,0 +1,128 @@
+Imports System.Drawing
+Imports System.Reflection
+
+Public Class KeywordSeiriTests
+    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Private Shared Iterator Function All(ByVal _nodes As TreeNodeCollection) As IEnumerable(Of TreeNode)
+        For Each n As TreeNode In _nodes
+            Yield n
+            For Each c As TreeNode In All(n.Nodes)
+                Yield c
+            Next
+        Next
+    End Function
+
+    ''' <summary>The centre of the tag's node, shown as the user expands its folder.</summary>
+    Private Shared Function Centre(ByVal _form As FormKeywordSeiri, ByVal _tag As String) As Point
+        Dim node As TreeNode = All(_form.TreeViewKeyword.Nodes).First(Function(n) CStr(n.Tag) = _tag)
+        node.EnsureVisible()
+        Dim b As Rectangle = node.Bounds
+        Return New Point(b.X + b.Width \ 2, b.Y + b.Height \ 2)
+    End Function
+
+    ''' <summary>Right-clicks the tag's node, so the menu acts on it.</summary>
+    Private Shared Sub Press(ByVal _form As FormKeywordSeiri, ByVal _tag As String)
+        Dim p As Point = Centre(_form, _tag)
+        _form.GetType().GetMethod("TreeViewKeyword_MouseDown", Hidden).Invoke(_form,
+            {_form.TreeViewKeyword, New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0)})
+    End Sub
+
+    ''' <summary>Types a name into the label being edited and ends the edit.</summary>
+    Private Shared Sub Type(ByVal _form As FormKeywordSeiri, ByVal _name As String)
+        Dim tv As TreeView = _form.TreeViewKeyword
+        tv.Controls.OfType(Of TextBox)().First().Text = _name
+        tv.SelectedNode.EndEdit(False)
+    End Sub
+
+    <Fact>
+    Public Sub TagEditorCreatesRenamesChangesDeletesAndMovesTags()
+        Ui.Run(Sub()
+                   Data.Fresh({Data.Tag(1, "仕事", _folder:=True), Data.Tag(2, "資料", 1), Data.Tag(3, "趣味"), Data.Tag(4, "箱", _folder:=True)},
+                              {Data.Item("http://a/", "A", ClassMainData.fileShurui.url, "_2__3_")})
+                   g_mainobject = New ClassMainData(Data.Folder)
+                   g_tagObject = New ClassKeyword(Data.Folder)
+                   g_no = New ClassNo
+                   g_no.itemNoLoad()
+                   g_no.tagNoLoad()
+                   Dim f As New FormKeywordSeiri With {._entryMode = False}
+                   f.Show()
+                   Application.DoEvents()
+                   Dim tags As Dictionary(Of Integer, ClassKeyword.tagdata) = g_tagObject.list
+                   Assert.False(f.PanelInfo.Visible)
+
+                   Press(f, "f1")
+                   f.フォルダの新規作成ToolStripMenuItem.PerformClick()
+                   Type(f, "企画")
+                   Assert.Equal(("企画", 1, ClassKeyword.shurui.folder), (tags(6).name, tags(6).parentNo, tags(6).shurui))
+
+                   Press(f, "f6")
+                   f.キーワードタグの新規作成ToolStripMenuItem.PerformClick()
+                   Ui.Answer(DialogResult.No)
+                   Type(f, "資料")
+                   Assert.Equal(("新規キーワード", 6, ClassKeyword.shurui.keyword), (tags(7).name, tags(7).parentNo, tags(7).shurui))
+                   Press(f, "k7")
+                   f.名前の変更ToolStripMenuItem.PerformClick()
+                   Ui.Answer(DialogResult.Yes)
+                   Type(f, "資料")
+                   Assert.Equal("資料", tags(7).name)
+                   Assert.Equal(Enumerable.Repeat("同名タグの確認: 同名のキーワードタグがありますが登録を続行しますか？", 2), Ui.Shown)
+
+                   Press(f, "f1")
+                   Assert.False(f.種類の変更ToolStripMenuItem.Enabled)
+                   Press(f, "k3")
+                   f.種類の変更ToolStripMenuItem.PerformClick()
+                   Assert.Equal(ClassKeyword.shurui.folder, tags(3).shurui)
+
+                   Ui.Shown.Clear()
+                   Press(f, "f1")
+                   f.削除ToolStripMenuItem.PerformClick()
+                   Assert.True(tags.ContainsKey(1))
+                   Assert.Equal("タグフォルダの削除: 先にフォルダ内のタグを削除してからでなければ削除できません。", Ui.Shown.Single())
+                   Press(f, "k2")
+                   Ui.Answer(DialogResult.Yes)
+                   f.削除ToolStripMenuItem.PerformClick()
+                   Assert.False(tags.ContainsKey(2))
+                   Assert.Equal("_3_", g_mainobject.getTag("http://a/"))
+
+                   Press(f, "k7")
+                   f.切り取りVToolStripMenuItem.PerformClick()
+                   Press(f, "f4")
+                   f.張り付けVToolStripMenuItem.PerformClick()
+                   Assert.Equal(4, tags(7).parentNo)
+
+                   Dim source As TreeNode = All(f.TreeViewKeyword.Nodes).First(Function(n) CStr(n.Tag) = "f4")
+                   Dim drop As Point = f.TreeViewKeyword.PointToScreen(Centre(f, "f1"))
+                   f.GetType().GetMethod("TreeViewKeyword_DragDrop", Hidden).Invoke(f,
+                       {f.TreeViewKeyword, New DragEventArgs(New DataObject(source), 0, drop.X, drop.Y, DragDropEffects.All, DragDropEffects.Move)})
+                   Assert.Equal(1, New ClassKeyword(Data.Folder).list(4).parentNo)
+                   f.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub BigPictureShowsTheFileAndClosesOnClick()
+        Ui.Run(Sub()
+                   For Each size As Integer In {40, 2000}
+                       Dim file As String = Path.Combine(Data.Folder, "big" & size & ".png")
+                       Using bmp As New Bitmap(size, size \ 2)
+                           bmp.Save(file)
+                       End Using
+                       Dim shown As Size
+                       Dim mode As PictureBoxSizeMode
+                       Ui.Answer(Function(f)
+                                     Dim big As FormBigPic = CType(f, FormBigPic)
+                                     shown = big.PictureBoxMain.Image.Size
+                                     mode = big.PictureBoxMain.SizeMode
+                                     big.GetType().GetMethod("PictureBoxMain_Click", Hidden).Invoke(big, {big.PictureBoxMain, EventArgs.Empty})
+                                     Return True
+                                 End Function)
+                       Dim pic As New FormBigPic With {.f_path = file}
+                       pic.ShowDialog()
+                       Assert.Equal(New Size(size, size \ 2), shown)
+                       Assert.Equal(If(size = 40, PictureBoxSizeMode.CenterImage, PictureBoxSizeMode.Zoom), mode)
+                   Next
+               End Sub)
+    End Sub
+
+End Class
