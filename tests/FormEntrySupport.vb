@@ -1,28 +1,15 @@
 Imports System.Net
-Imports System.Reflection
 Imports System.Threading
 
 ''' <summary>
-''' Drives FormEntry as a user does: a drop on Form1, and answers for FormEntry, the file dialog
-''' and the private mouse handlers of the forms.
+''' Drives FormEntry as a user does: a drop on Form1, and answers for FormEntry.
 ''' </summary>
 Public Module Entry
-    Public Function Handler(ByVal _form As Form, ByVal _name As String, ByVal ParamArray _args() As Object) As Object
-        Return _form.GetType().GetMethod(_name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(_form, _args)
-    End Function
-
     ''' <summary>
     ''' Drops text or files on Form1's list, as the user does.
     ''' </summary>
     Public Sub Drop(ByVal _main As Form1, ByVal _data As DataObject)
-        Handler(_main, "ListViewView_DragDrop", _main.ListViewView, New DragEventArgs(_data, 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link))
-    End Sub
-
-    ''' <summary>
-    ''' Presses a mouse button inside _at, through the form's private MouseDown handler.
-    ''' </summary>
-    Public Sub Press(ByVal _form As Form, ByVal _handler As String, ByVal _control As Control, ByVal _at As System.Drawing.Rectangle, ByVal _button As MouseButtons)
-        Handler(_form, _handler, _control, New MouseEventArgs(_button, 1, _at.X + _at.Width \ 2, _at.Y + _at.Height \ 2, 0))
+        Cmd.Raise(_main.ListViewView, "OnDragDrop", New DragEventArgs(_data, 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link))
     End Sub
 
     ''' <summary>
@@ -41,17 +28,6 @@ Public Module Entry
                           Return False
                       End If
                       f.BeginInvoke(Sub() _act(entry))
-                      Return True
-                  End Function)
-    End Sub
-
-    ''' <summary>
-    ''' Answers the next file dialog (Mono's own form) by typing _file and pressing Open.
-    ''' </summary>
-    Public Sub AnswerFile(ByVal _file As String)
-        Ui.Answer(Function(f)
-                      f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = _file
-                      CType(f.AcceptButton, Button).PerformClick()
                       Return True
                   End Function)
     End Sub

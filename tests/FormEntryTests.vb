@@ -42,7 +42,7 @@ Public Class FormEntryTests
                    Note(seen)
                    Drop(main, New DataObject("ノートパソコン"))
                    ' Only a file given with no title (the ファイル menu) reads its version info.
-                   AnswerFile(exe)
+                   Ui.Answer(Cmd.OpenFile(exe))
                    Note(seen)
                    main.ファイルFToolStripMenuItem.PerformClick()
                    Assert.Equal({"ファイル|報告書|" & doc & "|", "フォルダ|資料箱|" & box & "|", "メール|taro@example|taro@example.com|",
@@ -104,7 +104,7 @@ Public Class FormEntryTests
                                    e.ToolStripButtonFileLoad.PerformClick()
                                    e.ButtonOK.PerformClick()
                                End Sub)
-                   AnswerFile(jpg)
+                   Ui.Answer(Cmd.OpenFile(jpg))
                    Drop(main, New DataObject("カメラ"))
                    Assert.Equal(File.ReadAllBytes(jpg), File.ReadAllBytes(stored))
                    Assert.Equal(Path.GetFileName(stored), New ClassMainData(Data.Folder).getPict("アイテム1"))
@@ -143,12 +143,12 @@ Public Class FormEntryTests
                                  Dim k As FormKeywordSeiri = CType(f, FormKeywordSeiri)
                                  Dim tree As TreeView = k.TreeViewKeyword
                                  Dim node As Func(Of String, System.Drawing.Rectangle) = Function(t) tree.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = t).Bounds
-                                 Press(k, "TreeViewKeyword_MouseDown", tree, node("本"), MouseButtons.Right)
+                                 Cmd.Press(tree, MouseButtons.Right, node("本"))
                                  k.割当ToolStripMenuItem1.PerformClick()
-                                 Press(k, "TreeViewKeyword_MouseDown", tree, node("写真"), MouseButtons.Left)
-                                 Handler(k, "TreeViewKeyword_DoubleClick", tree, EventArgs.Empty)
+                                 Cmd.Press(tree, MouseButtons.Left, node("写真"))
+                                 Cmd.Raise(tree, "OnDoubleClick", EventArgs.Empty)
                                  Dim trip As ListViewItem = k.ListViewKeyword.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "旅行")
-                                 Press(k, "ListViewKeyword_MouseDown", k.ListViewKeyword, trip.Bounds, MouseButtons.Right)
+                                 Cmd.Press(k.ListViewKeyword, MouseButtons.Right, trip.Bounds)
                                  k.削除DToolStripMenuItem.PerformClick()
                                  k.ButtonOk.PerformClick()
                                  Return True

@@ -1,8 +1,6 @@
 Imports System.Drawing
-Imports System.Reflection
 
 Public Class KeywordSeiriTests
-    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     Private Shared Iterator Function All(ByVal _nodes As TreeNodeCollection) As IEnumerable(Of TreeNode)
         For Each n As TreeNode In _nodes
@@ -23,9 +21,7 @@ Public Class KeywordSeiriTests
 
     ''' <summary>Right-clicks the tag's node, so the menu acts on it.</summary>
     Private Shared Sub Press(ByVal _form As FormKeywordSeiri, ByVal _tag As String)
-        Dim p As Point = Centre(_form, _tag)
-        _form.GetType().GetMethod("TreeViewKeyword_MouseDown", Hidden).Invoke(_form,
-            {_form.TreeViewKeyword, New MouseEventArgs(MouseButtons.Right, 1, p.X, p.Y, 0)})
+        Cmd.Press(_form.TreeViewKeyword, MouseButtons.Right, New Rectangle(Centre(_form, _tag), Size.Empty))
     End Sub
 
     ''' <summary>Types a name into the label being edited and ends the edit.</summary>
@@ -93,8 +89,7 @@ Public Class KeywordSeiriTests
 
                    Dim source As TreeNode = All(f.TreeViewKeyword.Nodes).First(Function(n) CStr(n.Tag) = "f4")
                    Dim drop As Point = f.TreeViewKeyword.PointToScreen(Centre(f, "f1"))
-                   f.GetType().GetMethod("TreeViewKeyword_DragDrop", Hidden).Invoke(f,
-                       {f.TreeViewKeyword, New DragEventArgs(New DataObject(source), 0, drop.X, drop.Y, DragDropEffects.All, DragDropEffects.Move)})
+                   Cmd.Raise(f.TreeViewKeyword, "OnDragDrop", New DragEventArgs(New DataObject(source), 0, drop.X, drop.Y, DragDropEffects.All, DragDropEffects.Move))
                    Assert.Equal(1, New ClassKeyword(Data.Folder).list(4).parentNo)
                    f.Close()
                End Sub)
@@ -114,7 +109,7 @@ Public Class KeywordSeiriTests
                                      Dim big As FormBigPic = CType(f, FormBigPic)
                                      shown = big.PictureBoxMain.Image.Size
                                      mode = big.PictureBoxMain.SizeMode
-                                     big.GetType().GetMethod("PictureBoxMain_Click", Hidden).Invoke(big, {big.PictureBoxMain, EventArgs.Empty})
+                                     Cmd.Raise(big.PictureBoxMain, "OnClick", EventArgs.Empty)
                                      Return True
                                  End Function)
                        Dim pic As New FormBigPic With {.f_path = file}
