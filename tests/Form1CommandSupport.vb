@@ -6,7 +6,7 @@ Imports System.Reflection
 ''' its event reaches the handlers joined to it.
 ''' </summary>
 Public Module Cmd
-    Public Sub Raise(ByVal _control As Control, ByVal _name As String, ByVal _e As EventArgs)
+    Public Sub Raise(ByVal _control As Object, ByVal _name As String, ByVal _e As EventArgs)
         _control.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public) _
             .First(Function(m) m.Name = _name AndAlso m.GetParameters().Length = 1).Invoke(_control, {_e})
         Application.DoEvents()

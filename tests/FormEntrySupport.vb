@@ -4,7 +4,7 @@ Imports System.Threading
 ''' <summary>
 ''' Drives FormEntry as a user does: a drop on Form1, and answers for FormEntry.
 ''' </summary>
-Public Module Entry
+Public Module Registering
     ''' <summary>
     ''' Drops text or files on Form1's list, as the user does.
     ''' </summary>
