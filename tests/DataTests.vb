@@ -74,6 +74,31 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub FailedSaveRetriesThenGoesToAnotherFolder()
+        Ui.Run(Sub()
+                   Data.Fresh({Data.Tag(1, "A"), Data.Tag(2, "B")})
+                   g_tagObject = New ClassKeyword(Data.Folder)
+                   Dim blocked As String = Path.Combine(Data.Folder, "tag.xml")
+                   Dim other As String = Directory.CreateDirectory(Path.Combine(Data.Folder, "other")).FullName
+                   File.Delete(blocked)
+                   Directory.CreateDirectory(blocked)
+                   Try
+                       Ui.Answer(DialogResult.OK)
+                       Ui.Answer(DialogResult.Retry)
+                       Ui.Answer(DialogResult.OK)
+                       Ui.Answer(DialogResult.Cancel)
+                       Ui.Answer(Cmd.OpenFolder(other))
+                       g_tagObject.deleteTag(2)
+                       Assert.Equal({"エラー", "保存の再試行", "エラー", "保存の再試行"}, Ui.Shown.Take(4).Select(Function(s) s.Split(":"c)(0)))
+                       Assert.Equal({1}, New ClassKeyword(other).list.Keys)
+                   Finally
+                       Directory.Delete(blocked)
+                       Directory.Delete(other, True)
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub KeywordsKeepEveryFieldAndNumbersContinueAfterRestart()
         Ui.Run(Sub()
                    Dim box As ClassKeyword.tagdata = Data.Tag(5, "箱", 1, True)
