@@ -98,8 +98,9 @@ Public Class KeywordSeiriTests
     <Fact>
     Public Sub BigPictureShowsTheFileAndClosesOnClick()
         Ui.Run(Sub()
+                   Jobs.Clean()
                    For Each size As Integer In {40, 2000}
-                       Dim file As String = Path.Combine(Data.Folder, "big" & size & ".png")
+                       Dim file As String = Path.Combine(Jobs.Scratch, "big" & size & ".png")
                        Using bmp As New Bitmap(size, size \ 2)
                            bmp.Save(file)
                        End Using
