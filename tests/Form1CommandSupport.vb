@@ -17,10 +17,12 @@ Public Module Cmd
     End Sub
 
     ''' <summary>
-    ''' Mono's OpenFileDialog: the file name box, then its Open button.
+    ''' Mono's OpenFileDialog: the file name box, then its Open button. Where the folder it last
+    ''' showed is gone, it opens on the Desktop, and refuses any name while that folder is missing.
     ''' </summary>
     Public Function OpenFile(ByVal _path As String) As Func(Of Form, Boolean)
         Return Function(f)
+                   Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
                    f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = _path
                    f.AcceptButton.PerformClick()
                    Return True
