@@ -30,12 +30,20 @@ Public Module Jobs
         Return _main.ListViewView.Items.Cast(Of ListViewItem).First(Function(i) i.Text = _title)
     End Function
 
-    Public Function Node(ByVal _nodes As TreeNodeCollection, ByVal _text As String) As TreeNode
+    ''' <summary>
+    ''' Every node under _nodes, each before its children.
+    ''' </summary>
+    Public Iterator Function All(ByVal _nodes As TreeNodeCollection) As IEnumerable(Of TreeNode)
         For Each n As TreeNode In _nodes
-            Dim found As TreeNode = If(n.Text = _text, n, Node(n.Nodes, _text))
-            If found IsNot Nothing Then Return found
+            Yield n
+            For Each c As TreeNode In All(n.Nodes)
+                Yield c
+            Next
         Next
-        Return Nothing
+    End Function
+
+    Public Function Node(ByVal _nodes As TreeNodeCollection, ByVal _text As String) As TreeNode
+        Return All(_nodes).FirstOrDefault(Function(n) n.Text = _text)
     End Function
 
     Public Function Entry(ByVal _menu As ToolStripDropDownItem, ByVal ParamArray _path() As String) As ToolStripMenuItem
@@ -50,12 +58,14 @@ Public Module Jobs
     End Function
 
     ''' <summary>
-    ''' Empties the scratch folder, where Script puts its scripts.
+    ''' Empties the scratch folder, where Script puts its scripts and the tests their files, and
+    ''' returns it.
     ''' </summary>
-    Public Sub Clean()
+    Public Function Clean() As String
         If Directory.Exists(Scratch) Then Directory.Delete(Scratch, True)
         Directory.CreateDirectory(Scratch)
-    End Sub
+        Return Scratch
+    End Function
 
     ''' <summary>
     ''' An executable script in the scratch folder that adds a line to its file "runs".

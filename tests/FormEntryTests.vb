@@ -1,17 +1,6 @@
 Public Class FormEntryTests
 
     ''' <summary>
-    ''' An empty scratch folder for the files the tests register.
-    ''' </summary>
-    Private Shared Function Scratch() As String
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "FormEntryTests")
-        If Directory.Exists(dir) Then
-            Directory.Delete(dir, True)
-        End If
-        Return Directory.CreateDirectory(dir).FullName
-    End Function
-
-    ''' <summary>
     ''' Answers the next FormEntry by noting "kind|title|path|comment" as it shows them, then OK.
     ''' </summary>
     Private Shared Sub Note(ByVal _seen As List(Of String), Optional ByVal _ready As Func(Of FormEntry, Boolean) = Nothing)
@@ -26,7 +15,7 @@ Public Class FormEntryTests
         Ui.Run(Sub()
                    Data.Fresh()
                    File.WriteAllText(Data.Folder & "\itemno.ini", "4")
-                   Dim dir As String = Scratch()
+                   Dim dir As String = Jobs.Clean()
                    Dim doc As String = Path.Combine(dir, "報告書.txt")
                    File.WriteAllText(doc, "x")
                    Dim box As String = Directory.CreateDirectory(Path.Combine(dir, "資料箱")).FullName
@@ -93,7 +82,7 @@ Public Class FormEntryTests
     Public Sub PictureLoadedIsCopiedShownAgainAndDeleted()
         Ui.Run(Sub()
                    Data.Fresh()
-                   Dim jpg As String = Path.Combine(Scratch(), "photo.jpg")
+                   Dim jpg As String = Path.Combine(Jobs.Clean(), "photo.jpg")
                    Using picture As New System.Drawing.Bitmap(4, 4)
                        picture.Save(jpg, System.Drawing.Imaging.ImageFormat.Jpeg)
                    End Using
@@ -129,7 +118,7 @@ Public Class FormEntryTests
     <Fact>
     Public Sub AddTagAssignsByMenuAndDoubleClickAndUnassigns()
         Ui.Run(Sub()
-                   Dim box As String = Directory.CreateDirectory(Path.Combine(Scratch(), "資料箱")).FullName
+                   Dim box As String = Directory.CreateDirectory(Path.Combine(Jobs.Clean(), "資料箱")).FullName
                    Data.Fresh({Data.Tag(1, "本"), Data.Tag(2, "写真"), Data.Tag(3, "旅行")},
                               {Data.Item(box, "資料箱", ClassMainData.fileShurui.folder, "_3_")})
                    Dim main As Form1 = Data.ShowMain()
@@ -142,10 +131,9 @@ Public Class FormEntryTests
                    Ui.Answer(Function(f)
                                  Dim k As FormKeywordSeiri = CType(f, FormKeywordSeiri)
                                  Dim tree As TreeView = k.TreeViewKeyword
-                                 Dim node As Func(Of String, System.Drawing.Rectangle) = Function(t) tree.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = t).Bounds
-                                 Cmd.Press(tree, MouseButtons.Right, node("本"))
+                                 Cmd.Press(tree, MouseButtons.Right, Jobs.Node(tree.Nodes, "本").Bounds)
                                  k.割当ToolStripMenuItem1.PerformClick()
-                                 Cmd.Press(tree, MouseButtons.Left, node("写真"))
+                                 Cmd.Press(tree, MouseButtons.Left, Jobs.Node(tree.Nodes, "写真").Bounds)
                                  Cmd.Raise(tree, "OnDoubleClick", EventArgs.Empty)
                                  Dim trip As ListViewItem = k.ListViewKeyword.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "旅行")
                                  Cmd.Press(k.ListViewKeyword, MouseButtons.Right, trip.Bounds)

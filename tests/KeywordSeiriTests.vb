@@ -2,15 +2,6 @@ Imports System.Drawing
 
 Public Class KeywordSeiriTests
 
-    Private Shared Iterator Function All(ByVal _nodes As TreeNodeCollection) As IEnumerable(Of TreeNode)
-        For Each n As TreeNode In _nodes
-            Yield n
-            For Each c As TreeNode In All(n.Nodes)
-                Yield c
-            Next
-        Next
-    End Function
-
     ''' <summary>The centre of the tag's node, shown as the user expands its folder.</summary>
     Private Shared Function Centre(ByVal _form As FormKeywordSeiri, ByVal _tag As String) As Point
         Dim node As TreeNode = All(_form.TreeViewKeyword.Nodes).First(Function(n) CStr(n.Tag) = _tag)
