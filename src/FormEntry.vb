@@ -49,6 +49,7 @@ Public Class FormEntry
                 End If
 
                 m_viewImage = obj.pict
+                _index = obj.index
 
             Else
                 If File.Exists(_path) = True Then
@@ -202,13 +203,14 @@ Public Class FormEntry
             ' Avoids overwriting an existing file. For example, photo.jpg becomes photo1.jpg, then
             ' photo2.jpg.
             Do While My.Computer.FileSystem.FileExists(newfilepath) = True
-                newfilepath = pictPath + "\" + filenameMae + i.ToString + minitype
+                filename = filenameMae + i.ToString + minitype
+                newfilepath = pictPath + "\" + filename
                 i = i + 1
             Loop
 
             Try
                 My.Computer.FileSystem.CopyFile(m_viewImage, newfilepath)
-                m_viewImage = Path.GetFileName(newfilepath)
+                m_viewImage = filename
             Catch ex As Exception
                 ' A failed copy is reported but does not fail the check.
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")

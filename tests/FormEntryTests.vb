@@ -96,7 +96,7 @@ Public Class FormEntryTests
                    Ui.Answer(Cmd.OpenFile(jpg))
                    Drop(main, New DataObject("カメラ"))
                    Assert.Equal(File.ReadAllBytes(jpg), File.ReadAllBytes(stored))
-                   Assert.Equal(Path.GetFileName(stored), New ClassMainData(Data.Folder).getPict("アイテム1"))
+                   Assert.Equal("photo.jpg", New ClassMainData(Data.Folder).getPict("アイテム1"))
 
                    Dim shown As New List(Of Boolean)
                    AnswerEntry(Sub(e)
@@ -107,11 +107,19 @@ Public Class FormEntryTests
                                End Sub)
                    Ui.Answer(DialogResult.Yes)
                    Drop(main, New DataObject("アイテム1"))
-                   ' Under Mono "\" is no separator: the stored name keeps "<folder>\pict\", so the
-                   ' picture is not found again there (a host limit); elsewhere it is shown.
-                   Assert.True(shown(0) OrElse Path.DirectorySeparatorChar = "/"c)
-                   Assert.False(shown(1))
+                   Assert.Equal({True, False}, shown)
                    Assert.Equal("", New ClassMainData(Data.Folder).getPict("アイテム1"))
+
+                   ' the same picture again takes a new name beside the stored one
+                   File.Delete(Data.Folder & "\pict\photo1.jpg")
+                   AnswerEntry(Sub(e)
+                                   e.ToolStripButtonFileLoad.PerformClick()
+                                   e.ButtonOK.PerformClick()
+                               End Sub)
+                   Ui.Answer(Cmd.OpenFile(jpg))
+                   Drop(main, New DataObject("アイテム1"))
+                   Assert.Equal("photo1.jpg", New ClassMainData(Data.Folder).getPict("アイテム1"))
+                   Assert.True(File.Exists(Data.Folder & "\pict\photo1.jpg"))
                End Sub)
     End Sub
 
