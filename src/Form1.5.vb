@@ -548,7 +548,7 @@ Partial Public Class Form1
             m_joukenSet()
             m_filter()
             m_treeKeywordUpdate()
-            m_wariateTaglistUpdate(TextBoxPath.Text)
+            If TextBoxPath.Text <> "" Then m_infoSet(TextBoxPath.Text)
          End If
       End With
    End Sub
@@ -669,6 +669,14 @@ Partial Public Class Form1
       Dim msg As String = "「" & g_mainobject.getObject(_path).title & "」を削除します。よろしいですか？"
       If MsgBox(msg, MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "アイテムの削除") = MsgBoxResult.Yes Then
          g_mainobject.deleteData(_path)
+         ' The panel shows no item once its item is gone.
+         If _path = TextBoxPath.Text Then
+            TextBoxPath.Text = ""
+            TextBoxTitle.Text = ""
+            TextBoxComent.Text = ""
+            ListViewTag.Items.Clear()
+            PictureBoxImage.Image = Nothing
+         End If
          m_filter()
       End If
    End Sub

@@ -329,19 +329,12 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' A tag chosen by mouse or keyboard becomes condition 1. The right-click menu selects its
-    ''' node in code, which leaves the list and its selection as they are.
+    ''' A tag chosen by mouse or keyboard is the one the tree's commands act on. The list and its
+    ''' selection stay as they are, so a double-click assigns the tag to the selected items.
     ''' </summary>
     Private Sub TreeViewKeyword_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeViewKeyword.AfterSelect
         If e.Action = TreeViewAction.ByMouse Or e.Action = TreeViewAction.ByKeyboard Then
-            m_jouken1 = CInt(e.Node.Tag.ToString.Substring(1))
-            ToolStripComboBox1.Text = e.Node.Text
-            If e.Node.Tag.ToString.Substring(0, 1) = "f" Then
-                ToolStripComboBox1.Image = My.Resources.tagfolder.ToBitmap
-            Else
-                ToolStripComboBox1.Image = My.Resources.tag.ToBitmap
-            End If
-            m_filter()
+            m_lastSelectTag = e.Node
         End If
     End Sub
 

@@ -535,7 +535,9 @@ Public Class FormKeywordSeiri
                 e.Y)))
             Dim source As TreeNode = _
                 CType(e.Data.GetData(GetType(TreeNode)), TreeNode)
-            If destination IsNot source AndAlso _
+            If destination Is Nothing Then
+                ' Blank space takes the tag to the top level.
+            ElseIf destination IsNot source AndAlso _
                Not IsChildNode(source, destination) Then
                 ' Only folders can receive a drop, since a tag is never a parent. Selecting the
                 ' folder shows the user where the drop will land.
@@ -565,7 +567,7 @@ Public Class FormKeywordSeiri
             '移動
             Dim destination As TreeNode = tv.GetNodeAt(tv.PointToClient(New _
                 Point(e.X, e.Y)))
-            If destination IsNot source AndAlso _
+            If destination IsNot Nothing AndAlso destination IsNot source AndAlso _
                Not IsChildNode(source, destination) Then
 
                 ' The parent link is changed in the data first, then the clone is attached.
@@ -578,6 +580,7 @@ Public Class FormKeywordSeiri
                 destination.Expand()
                 tv.SelectedNode = count
             ElseIf destination Is Nothing Then
+                g_tagObject.parentNoChange(CInt(source.Tag.ToString.Substring(1)), 0)
                 Dim count As TreeNode = CType(source.Clone, TreeNode)
                 TreeViewKeyword.Nodes.Add(count)
                 tv.SelectedNode = count

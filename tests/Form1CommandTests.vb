@@ -220,30 +220,37 @@ Public Class Form1CommandTests
     End Sub
 
     <Fact>
-    Public Sub TreeSelectionFiltersAndDoubleClickAssigns()
+    Public Sub TreeSelectionKeepsTheListAndDoubleClickAssigns()
         Ui.Run(Sub()
                    Data.Fresh({Data.Tag(2, "資料"), Data.Tag(3, "趣味")},
                               {Data.Item("アイテム1", "傘", ClassMainData.fileShurui.memo, "_2_"), Data.Item("アイテム2", "鞄", ClassMainData.fileShurui.memo, "_3_")})
                    My.MySettings.Default.hyoujiMode = 2
                    Dim main As Form1 = Data.ShowMain()
                    Dim tree As TreeView = main.TreeViewKeyword
-                   Dim listed As Func(Of IEnumerable(Of String)) = Function() main.ListViewView.Items.Cast(Of ListViewItem).Select(Function(i) i.Text)
+                   Cmd.ListAll(main)
+                   Jobs.Click(main, "傘")
+                   Jobs.Row(main, "傘").Selected = True
 
-                   Cmd.Press(tree, MouseButtons.Left, tree.Nodes(0).Bounds)
-                   Cmd.Press(tree, MouseButtons.Left, tree.Nodes(0).Bounds, "OnMouseUp")
-                   Assert.Equal("資料", main.ToolStripComboBox1.Text)
-                   Assert.Equal({"傘"}, listed())
-                   ' The right-click menu selects its node in code.
-                   Cmd.Press(tree, MouseButtons.Right, tree.Nodes(1).Bounds)
-                   Assert.Same(tree.Nodes(1), tree.SelectedNode)
-                   Assert.Equal("資料", main.ToolStripComboBox1.Text)
-                   Assert.Equal({"傘"}, listed())
-
-                   main.ListViewView.Items(0).Selected = True
+                   ' One row selected: the tag goes to the item shown.
                    Cmd.Press(tree, MouseButtons.Left, tree.Nodes(1).Bounds)
                    Cmd.Raise(tree, "OnDoubleClick", EventArgs.Empty)
                    Assert.Equal("_2__3_", g_mainobject.getTag("アイテム1"))
                    Assert.Equal({"資料", "趣味"}, main.ListViewTag.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+
+                   ' Choosing a tag leaves the list and its selection as they are; the double-click
+                   ' asks once for the two rows.
+                   Jobs.Row(main, "鞄").Selected = True
+                   Cmd.Press(tree, MouseButtons.Left, tree.Nodes(0).Bounds)
+                   Cmd.Press(tree, MouseButtons.Left, tree.Nodes(0).Bounds, "OnMouseUp")
+                   Assert.Equal(2, main.ListViewView.SelectedItems.Count)
+                   Ui.Answer(DialogResult.Yes)
+                   Cmd.Raise(tree, "OnDoubleClick", EventArgs.Empty)
+                   Assert.Equal({"_2__3_", "_3__2_"}, {"アイテム1", "アイテム2"}.Select(Function(p) g_mainobject.getTag(p)))
+                   Assert.Equal({"タグの割り当て: 「資料」タグを2件のアイテムに割り当てます。よろしいですか？"}, Ui.Shown)
+                   ' The right-click menu selects its node in code.
+                   Cmd.Press(tree, MouseButtons.Right, tree.Nodes(1).Bounds)
+                   Assert.Same(tree.Nodes(1), tree.SelectedNode)
+                   Assert.Equal(2, main.ListViewView.Items.Count)
                    main.Close()
                End Sub)
     End Sub

@@ -82,8 +82,17 @@ Public Class Form1JobTests
                    main.TextBoxTitle.Focus()
                    main.TextBoxComent.Focus()
                    Assert.Equal("改題 新注", g_mainobject.getObject(run).title & " " & g_mainobject.getObject(run).coment)
+
+                   ' 削除 of the item shown leaves the panel with no item to write back
+                   Jobs.Press(main, "走", MouseButtons.Right)
+                   Ui.Answer(DialogResult.Yes)
+                   main.削除DToolStripMenuItem.PerformClick()
+                   main.TextBoxTitle.Focus()
+                   main.TextBoxComent.Focus()
+                   Assert.Equal({"", ""}, {main.TextBoxPath.Text, main.TextBoxTitle.Text})
+                   Assert.False(g_mainobject.isEntry(run))
                    main.Close()
-                   Assert.Empty(Ui.Shown)
+                   Assert.Equal({"アイテムの削除: 「改題」を削除します。よろしいですか？"}, Ui.Shown)
                End Sub)
     End Sub
 
@@ -134,7 +143,9 @@ Public Class Form1JobTests
     <Fact>
     Public Sub EditOpensTheEntryOnTheItemAndRefreshes()
         Ui.Run(Sub()
-                   Data.Fresh({Data.Tag(1, "趣味")}, {Data.Item("アイテム1", "箱", Kind.memo, "_1_", "注")})
+                   Dim box As ClassMainData.mainData = Data.Item("アイテム1", "箱", Kind.memo, "_1_", "注")
+                   box.index = 7
+                   Data.Fresh({Data.Tag(1, "趣味")}, {box})
                    Dim main As Form1 = Data.ShowMain()
                    Dim seen As String = ""
                    For Each title As String In {"大箱", "小箱"}
@@ -153,10 +164,17 @@ Public Class Form1JobTests
                    Assert.Equal({"大箱", "(すべて開く)"}, Texts(main.ToolStripDropDownButtonList))
 
                    main.リストビューフルFToolStripMenuItem.PerformClick()
+                   Click(main, "大箱")
                    Jobs.Press(main, "大箱", MouseButtons.Right)
                    main.編集ToolStripMenuItem.PerformClick()
                    Assert.Equal("大箱 アイテム1 注 趣味", seen)
                    Assert.Equal("小箱", main.ListViewView.Items(0).Text)
+                   ' the panel shows the edit, and leaving its title box keeps it
+                   main.TextBoxTitle.Focus()
+                   main.TextBoxComent.Focus()
+                   Assert.Equal("小箱", main.TextBoxTitle.Text)
+                   Assert.Equal("小箱", g_mainobject.getObject("アイテム1").title)
+                   Assert.Equal(7, g_mainobject.getObject("アイテム1").index)
                    Assert.Equal("_1_", g_mainobject.getTag("アイテム1"))
                    main.Close()
                    Assert.Equal({"登録: ", "登録: "}, Ui.Shown)

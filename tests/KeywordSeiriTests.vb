@@ -82,6 +82,15 @@ Public Class KeywordSeiriTests
                    Dim drop As Point = f.TreeViewKeyword.PointToScreen(Centre(f, "f1"))
                    Cmd.Raise(f.TreeViewKeyword, "OnDragDrop", New DragEventArgs(New DataObject(source), 0, drop.X, drop.Y, DragDropEffects.All, DragDropEffects.Move))
                    Assert.Equal(1, New ClassKeyword(Data.Folder).list(4).parentNo)
+                   ' a tag dragged onto blank space goes to the top level
+                   Dim keyword As TreeNode = All(f.TreeViewKeyword.Nodes).First(Function(n) CStr(n.Tag) = "k7")
+                   Dim blank As Point = f.TreeViewKeyword.PointToScreen(New Point(2, f.TreeViewKeyword.ClientSize.Height - 2))
+                   Dim onBlank As New DragEventArgs(New DataObject(keyword), 0, blank.X, blank.Y, DragDropEffects.Move, DragDropEffects.Move)
+                   Cmd.Raise(f.TreeViewKeyword, "OnDragOver", onBlank)
+                   Assert.Equal(DragDropEffects.Move, onBlank.Effect)
+                   Cmd.Raise(f.TreeViewKeyword, "OnDragDrop", onBlank)
+                   Assert.Equal(0, New ClassKeyword(Data.Folder).list(7).parentNo)
+                   Assert.Contains(f.TreeViewKeyword.Nodes.Cast(Of TreeNode), Function(n) CStr(n.Tag) = "k7")
                    f.Close()
                End Sub)
     End Sub
