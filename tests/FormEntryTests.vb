@@ -86,19 +86,24 @@ Public Class FormEntryTests
                    Using picture As New System.Drawing.Bitmap(4, 4)
                        picture.Save(jpg, System.Drawing.Imaging.ImageFormat.Jpeg)
                    End Using
-                   Dim stored As String = Data.Folder & "\pict\photo.jpg"
-                   File.Delete(stored)
+                   For Each name As String In {"photo.jpg", "photo1.jpg"}
+                       File.Delete(Data.Folder & "\pict\" & name)
+                   Next
                    Dim main As Form1 = Data.ShowMain()
-                   AnswerEntry(Sub(e)
-                                   e.ToolStripButtonFileLoad.PerformClick()
-                                   e.ButtonOK.PerformClick()
-                               End Sub)
-                   Ui.Answer(Cmd.OpenFile(jpg))
-                   Drop(main, New DataObject("カメラ"))
-                   Assert.Equal(File.ReadAllBytes(jpg), File.ReadAllBytes(stored))
-                   Assert.Equal("photo.jpg", New ClassMainData(Data.Folder).getPict("アイテム1"))
-
+                   ' loaded again, the same picture takes a new name beside the stored one
                    Dim shown As New List(Of Boolean)
+                   For Each stored As String In {"photo.jpg", "photo1.jpg"}
+                       AnswerEntry(Sub(e)
+                                       shown.Add(e.PictureBoxView.Image IsNot Nothing)
+                                       e.ToolStripButtonFileLoad.PerformClick()
+                                       e.ButtonOK.PerformClick()
+                                   End Sub)
+                       Ui.Answer(Cmd.OpenFile(jpg))
+                       Drop(main, New DataObject(If(stored = "photo.jpg", "カメラ", "アイテム1")))
+                       Assert.Equal(File.ReadAllBytes(jpg), File.ReadAllBytes(Data.Folder & "\pict\" & stored))
+                       Assert.Equal(stored, New ClassMainData(Data.Folder).getPict("アイテム1"))
+                   Next
+
                    AnswerEntry(Sub(e)
                                    shown.Add(e.PictureBoxView.Image IsNot Nothing)
                                    e.ToolStripButtonPictDelete.PerformClick()
@@ -107,19 +112,8 @@ Public Class FormEntryTests
                                End Sub)
                    Ui.Answer(DialogResult.Yes)
                    Drop(main, New DataObject("アイテム1"))
-                   Assert.Equal({True, False}, shown)
+                   Assert.Equal({False, True, True, False}, shown)
                    Assert.Equal("", New ClassMainData(Data.Folder).getPict("アイテム1"))
-
-                   ' the same picture again takes a new name beside the stored one
-                   File.Delete(Data.Folder & "\pict\photo1.jpg")
-                   AnswerEntry(Sub(e)
-                                   e.ToolStripButtonFileLoad.PerformClick()
-                                   e.ButtonOK.PerformClick()
-                               End Sub)
-                   Ui.Answer(Cmd.OpenFile(jpg))
-                   Drop(main, New DataObject("アイテム1"))
-                   Assert.Equal("photo1.jpg", New ClassMainData(Data.Folder).getPict("アイテム1"))
-                   Assert.True(File.Exists(Data.Folder & "\pict\photo1.jpg"))
                End Sub)
     End Sub
 
