@@ -504,7 +504,7 @@ Public Class FormKeywordSeiri
           TreeViewKeyword.DoDragDrop(e.Item, DragDropEffects.All)
 
         If (ret And DragDropEffects.Move) = DragDropEffects.Move Then
-            TreeViewKeyword.Nodes.Remove(CType(e.Item, TreeNode))
+            CType(e.Item, TreeNode).Remove()
         End If
     End Sub
 

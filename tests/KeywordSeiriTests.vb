@@ -15,6 +15,40 @@ Public Class KeywordSeiriTests
         Cmd.Press(_form.TreeViewKeyword, MouseButtons.Right, New Rectangle(Centre(_form, _tag), Size.Empty))
     End Sub
 
+    ''' <summary>
+    ''' Drags the tag's node to the point as the user does. ItemDrag starts Mono's drag loop, which
+    ''' runs no timers here, so another thread moves the pointer there; the drop comes once the tree
+    ''' accepts the move, as when the button is released.
+    ''' </summary>
+    Private Shared Sub Drag(ByVal _form As FormKeywordSeiri, ByVal _tag As String, ByVal _to As Point)
+        Dim tv As TreeView = _form.TreeViewKeyword
+        Dim accepted, dropped, landed As Boolean
+        Dim over As DragEventHandler = Sub(s, e) accepted = e.Effect = DragDropEffects.Move
+        Dim drop As DragEventHandler = Sub(s, e) landed = True
+        Dim query As QueryContinueDragEventHandler = Sub(s, e)
+                                                         If accepted AndAlso Not dropped Then e.Action = DragAction.Drop : dropped = True
+                                                     End Sub
+        AddHandler tv.DragOver, over
+        AddHandler tv.QueryContinueDrag, query
+        AddHandler tv.DragDrop, drop
+        Dim target As Point = tv.PointToScreen(_to)
+        Dim mover As New Threading.Thread(Sub()
+                                              For i As Integer = 1 To 100
+                                                  Threading.Thread.Sleep(100)
+                                                  If dropped Then Exit For
+                                                  Cursor.Position = New Point(target.X, target.Y + i Mod 2)
+                                              Next
+                                          End Sub) With {.IsBackground = True}
+        Cursor.Position = target
+        mover.Start()
+        Cmd.Raise(tv, "OnItemDrag", New ItemDragEventArgs(MouseButtons.Left, All(tv.Nodes).First(Function(n) CStr(n.Tag) = _tag)))
+        mover.Join()
+        Ui.WaitFor(Function() landed)
+        RemoveHandler tv.DragOver, over
+        RemoveHandler tv.QueryContinueDrag, query
+        RemoveHandler tv.DragDrop, drop
+    End Sub
+
     ''' <summary>Types a name into the label being edited and ends the edit.</summary>
     Private Shared Sub Type(ByVal _form As FormKeywordSeiri, ByVal _name As String)
         Dim tv As TreeView = _form.TreeViewKeyword
@@ -78,19 +112,13 @@ Public Class KeywordSeiriTests
                    f.張り付けVToolStripMenuItem.PerformClick()
                    Assert.Equal(4, tags(7).parentNo)
 
-                   Dim source As TreeNode = All(f.TreeViewKeyword.Nodes).First(Function(n) CStr(n.Tag) = "f4")
-                   Dim drop As Point = f.TreeViewKeyword.PointToScreen(Centre(f, "f1"))
-                   Cmd.Raise(f.TreeViewKeyword, "OnDragDrop", New DragEventArgs(New DataObject(source), 0, drop.X, drop.Y, DragDropEffects.All, DragDropEffects.Move))
+                   Drag(f, "f4", Centre(f, "f1"))
                    Assert.Equal(1, New ClassKeyword(Data.Folder).list(4).parentNo)
-                   ' a tag dragged onto blank space goes to the top level
-                   Dim keyword As TreeNode = All(f.TreeViewKeyword.Nodes).First(Function(n) CStr(n.Tag) = "k7")
-                   Dim blank As Point = f.TreeViewKeyword.PointToScreen(New Point(2, f.TreeViewKeyword.ClientSize.Height - 2))
-                   Dim onBlank As New DragEventArgs(New DataObject(keyword), 0, blank.X, blank.Y, DragDropEffects.Move, DragDropEffects.Move)
-                   Cmd.Raise(f.TreeViewKeyword, "OnDragOver", onBlank)
-                   Assert.Equal(DragDropEffects.Move, onBlank.Effect)
-                   Cmd.Raise(f.TreeViewKeyword, "OnDragDrop", onBlank)
+                   ' a tag dragged out of its folder onto blank space goes to the top level, shown there alone
+                   Drag(f, "k7", New Point(2, f.TreeViewKeyword.ClientSize.Height - 2))
                    Assert.Equal(0, New ClassKeyword(Data.Folder).list(7).parentNo)
-                   Assert.Contains(f.TreeViewKeyword.Nodes.Cast(Of TreeNode), Function(n) CStr(n.Tag) = "k7")
+                   Assert.Equal({"f1", "f6", "f4", "f3", "k7"}, All(f.TreeViewKeyword.Nodes).Select(Function(n) CStr(n.Tag)))
+                   Assert.Equal({"f1", "f3", "k7"}, f.TreeViewKeyword.Nodes.Cast(Of TreeNode).Select(Function(n) CStr(n.Tag)))
                    f.Close()
                End Sub)
     End Sub
