@@ -17,8 +17,8 @@ Public Class KeywordSeiriTests
 
     ''' <summary>
     ''' Drags the tag's node to the point as the user does. ItemDrag starts Mono's drag loop, which
-    ''' runs no timers here, so another thread moves the pointer there; the drop comes once the tree
-    ''' accepts the move, as when the button is released.
+    ''' runs no timers here, so another thread has the form move the pointer there; the drop comes
+    ''' once the tree accepts the move, as when the button is released.
     ''' </summary>
     Private Shared Sub Drag(ByVal _form As FormKeywordSeiri, ByVal _tag As String, ByVal _to As Point)
         Dim tv As TreeView = _form.TreeViewKeyword
@@ -36,7 +36,8 @@ Public Class KeywordSeiriTests
                                               For i As Integer = 1 To 100
                                                   Threading.Thread.Sleep(100)
                                                   If dropped Then Exit For
-                                                  Cursor.Position = New Point(target.X, target.Y + i Mod 2)
+                                                  Dim p As New Point(target.X, target.Y + i Mod 2)
+                                                  tv.BeginInvoke(New Action(Sub() If Not dropped Then Cursor.Position = p))
                                               Next
                                           End Sub) With {.IsBackground = True}
         Cursor.Position = target
