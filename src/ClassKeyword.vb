@@ -374,8 +374,7 @@ Public Class ClassKeyword
                     Next
                 End Using
             Catch ex As Exception
-                ' Without a backup file, the error is swallowed and loading continues with what
-                ' the list holds.
+                ' Without a backup file, the error is rethrown, so a save cannot overwrite tag.xml.
                 If My.Computer.FileSystem.FileExists(_backup) Then
                     '' バックアップがある場合、ファイルが開けない事態の可能性がある
                     Dim msg As String = ex.Message
@@ -410,11 +409,12 @@ Public Class ClassKeyword
                         End If
                     End If
 
+                Else
+                    Throw ex
                 End If
             End Try
 
-            ' This runs on every path that does not throw, including a swallowed failure with no
-            ' backup.
+            ' This runs on every path that does not throw.
             backup(_path, _backup)
         Else
             '' ファイルがない場合は新規ファイル

@@ -469,8 +469,7 @@ Public Class ClassMainData
                     Next
                 End Using
             Catch ex As Exception
-                ' With no backup file the error is swallowed. mainList keeps whatever entries were
-                ' read before the failure.
+                ' With no backup file the error is rethrown, so a save cannot overwrite main.xml.
                 Dim exists As Boolean = My.Computer.FileSystem.FileExists(_backUp)
                 If exists Then
                     Dim mes As String = ex.Message
@@ -496,6 +495,8 @@ Public Class ClassMainData
                         End If
                     End If
 
+                Else
+                    Throw ex
                 End If
             End Try
             ' Runs after every load that did not throw, copying main.xml over main.bak.

@@ -513,6 +513,7 @@ Partial Public Class Form1
         Catch ex As Exception
             MsgBox("致命的なエラーが発生しました。アプリケーションを終了します。" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "エラー")
             Dispose()
+            Exit Sub
         End Try
         'クラスデータロード
         Try
@@ -520,12 +521,14 @@ Partial Public Class Form1
         Catch ex As Exception
             MsgBox("致命的なエラーが発生しました。アプリケーションを終了します。" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "エラー")
             Dispose()
+            Exit Sub
         End Try
         Try
             g_tagObject = New ClassKeyword(saveFolder)
         Catch ex As Exception
             MsgBox("致命的なエラーが発生しました。アプリケーションを終了します。" & vbCrLf & ex.Message, MsgBoxStyle.Critical, "エラー")
             Dispose()
+            Exit Sub
         End Try
         g_no = New ClassNo
         g_no.itemNoLoad()

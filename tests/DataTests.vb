@@ -74,6 +74,27 @@ Public Class DataTests
     End Sub
 
     <Fact>
+    Public Sub UnreadableFileWithNoBackupStopsTheStartAndIsKept()
+        Ui.Run(Sub()
+                   Dim thrown As New List(Of Exception)
+                   Dim record As Threading.ThreadExceptionEventHandler = Sub(sender, e) thrown.Add(e.Exception)
+                   AddHandler Application.ThreadException, record
+                   For Each name As String In {"main", "tag"}
+                       Data.Fresh()
+                       File.WriteAllText(Path.Combine(Data.Folder, name & ".xml"), "<broken")
+                       g_mainobject = Nothing
+                       g_tagObject = Nothing
+                       Assert.True(Data.ShowMain().IsDisposed)
+                       Assert.Equal("<broken", File.ReadAllText(Path.Combine(Data.Folder, name & ".xml")))
+                       Assert.False(File.Exists(Path.Combine(Data.Folder, name & ".bak")))
+                   Next
+                   RemoveHandler Application.ThreadException, record
+                   Assert.Empty(thrown)
+                   Assert.Equal({"エラー", "エラー"}, Ui.Shown.Select(Function(s) s.Split(":"c)(0)))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub FailedSaveRetriesThenGoesToAnotherFolder()
         Ui.Run(Sub()
                    Data.Fresh({Data.Tag(1, "A"), Data.Tag(2, "B")})
