@@ -102,7 +102,7 @@ Public Class ClassKeyword
             Dim data As tagdata = m_list(_id)
             Return data.shurui
         End If
-        Return ""
+        Return shurui.keyword
     End Function
 
     ''' <summary>

@@ -30,13 +30,19 @@ Partial Public Class Form1
         m_isEditLock = True
         Dim data As ClassMainData.mainData
         data = g_mainobject.getObject(_path)
+        Dim oldImage As System.Drawing.Image = PictureBoxImage.Image
         '画像
         If data.pict = "" Then
             PictureBoxImage.SizeMode = PictureBoxSizeMode.CenterImage
             Select Case data.shurui
                 Case ClassMainData.fileShurui.file
-                    ' ExtractAssociatedIcon needs the file to exist at _path.
-                    PictureBoxImage.Image = Icon.ExtractAssociatedIcon(_path).ToBitmap()
+                    ' ExtractAssociatedIcon needs the file to exist at _path. A moved or deleted
+                    ' file shows the shared blueimg image, as in the list.
+                    Try
+                        PictureBoxImage.Image = Icon.ExtractAssociatedIcon(_path).ToBitmap()
+                    Catch ex As Exception
+                        PictureBoxImage.Image = My.Resources.blueimg.ToBitmap()
+                    End Try
                 Case ClassMainData.fileShurui.folder
                     PictureBoxImage.Image = My.Resources.Hyoujun.ToBitmap()
                 Case ClassMainData.fileShurui.mail
@@ -67,6 +73,10 @@ Partial Public Class Form1
                 PictureBoxImage.Image = Image.FromFile(picdata)
             End If
 
+        End If
+        ' A replaced picture is disposed, so its file is not kept open.
+        If oldImage IsNot Nothing AndAlso oldImage IsNot PictureBoxImage.Image Then
+            oldImage.Dispose()
         End If
         'タイトル
         Dim label As String = "パス"

@@ -59,8 +59,9 @@ Public Class Form1JobTests
                    file.entryDate = #5/6/2020#
                    file.buyDate = #7/8/2021#
                    file.lastAccessDatetime = #9/10/2022#
+                   Dim gone As String = Script("gone.sh")
                    Data.Fresh(Tags(), {file, Data.Item(Scratch, "棚", Kind.folder), Data.Item("http://example.com/", "網", Kind.url),
-                                       Data.Item("a@example.com", "便", Kind.mail), Data.Item("アイテム1", "箱", Kind.memo)})
+                                       Data.Item("a@example.com", "便", Kind.mail), Data.Item("アイテム1", "箱", Kind.memo), Data.Item(gone, "消", Kind.file, "_9_")})
                    My.MySettings.Default.hyoujiMode = 2
                    Dim main As Form1 = Data.ShowMain()
                    Entry(main.ToolStripComboBox1, "(全件)").PerformClick()
@@ -91,6 +92,15 @@ Public Class Form1JobTests
                    main.TextBoxComent.Focus()
                    Assert.Equal({"", ""}, {main.TextBoxPath.Text, main.TextBoxTitle.Text})
                    Assert.False(g_mainobject.isEntry(run))
+
+                   ' a file deleted since the start, with a tag that has gone, is shown and its edits are saved
+                   IO.File.Delete(gone)
+                   Click(main, "消")
+                   Assert.Equal({" 9"}, main.ListViewTag.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & i.SubItems(1).Text))
+                   main.TextBoxTitle.Text = "旧"
+                   main.TextBoxTitle.Focus()
+                   main.TextBoxComent.Focus()
+                   Assert.Equal("旧", g_mainobject.getObject(gone).title)
                    main.Close()
                    Assert.Equal({"アイテムの削除: 「改題」を削除します。よろしいですか？"}, Ui.Shown)
                End Sub)
