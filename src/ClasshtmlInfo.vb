@@ -28,26 +28,26 @@ Public Class ClasshtmlInfo
         Dim targetUrl As String = m_url
         Dim html As String
         'WebClientオブジェクトのインスタンスを作成
-        Dim wc As New System.Net.WebClient()
-        'asciiでひとまずダウンロード
-        wc.Encoding = System.Text.Encoding.ASCII
-        ' The first pass only looks for the charset meta tag, which is ASCII text, so decoding
-        ' other bytes wrongly does no harm here.
-        Dim ascdata As String = wc.DownloadString(targetUrl)
+        Using wc As New System.Net.WebClient()
+            'asciiでひとまずダウンロード
+            wc.Encoding = System.Text.Encoding.ASCII
+            ' The first pass only looks for the charset meta tag, which is ASCII text, so decoding
+            ' other bytes wrongly does no harm here.
+            Dim ascdata As String = wc.DownloadString(targetUrl)
 
-        'コード調査
-        Dim charcode As String = m_codeCheck(ascdata)
-        '見つからない場合(空）はシフトジス
-        If charcode = "" Then
-            ' With no charset declared, Shift_JIS is assumed.
-            charcode = "shift-jis"
-        End If
-        'エンコーディングを変更してダウンロード
-        wc.Encoding = System.Text.Encoding.GetEncoding(charcode)
-        ' The page is requested a second time, now decoded with the found encoding.
-        html = wc.DownloadString(targetUrl)
+            'コード調査
+            Dim charcode As String = m_codeCheck(ascdata)
+            '見つからない場合(空）はシフトジス
+            If charcode = "" Then
+                ' With no charset declared, Shift_JIS is assumed.
+                charcode = "shift-jis"
+            End If
+            'エンコーディングを変更してダウンロード
+            wc.Encoding = System.Text.Encoding.GetEncoding(charcode)
+            ' The page is requested a second time, now decoded with the found encoding.
+            html = wc.DownloadString(targetUrl)
         '後始末
-        wc.Dispose()
+        End Using
 
         ' Each setter leaves its value as "" when its pattern does not match.
         m_setTitle(html)
@@ -66,9 +66,9 @@ Public Class ClasshtmlInfo
         'メタタグ調査
         Dim reg As Regex
         Dim matches As System.Text.RegularExpressions.MatchCollection
-        ' [^>]* lets this match both charset="x" and content="text/html; charset=x". The capture
-        ' stops at a quote, so charset="UTF-8" gives UTF-8.
-        reg = New Regex("<meta\s+[^>]*charset\s*=\s*([-_\w]+)", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+        ' [^>]* lets this match both charset="x" and content="text/html; charset=x". An opening
+        ' quote is skipped and the capture stops at the closing one, so charset="UTF-8" gives UTF-8.
+        reg = New Regex("<meta\s+[^>]*charset\s*=\s*[""']?([-_\w]+)", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
         matches = reg.Matches(source)
 
         Dim code As String = ""

@@ -44,12 +44,14 @@ Public Class LibraryTests
                 "<title>Foo" & vbCrLf & "Bar</title><meta name=""description"" content=""説明です"">" &
                 "<link rel=""shortcut icon"" href=""/img/fav.ico""></head></html>")},
             {"/d/b.html", System.Text.Encoding.GetEncoding("shift_jis").GetBytes("<title>日本語" & vbLf & "題</title>" & vbLf &
-                "<meta content='概要' name='description'>" & vbLf & "<link rel=""shortcut icon"" href=""fav.ico"">")}}
+                "<meta content='概要' name='description'>" & vbLf & "<link rel=""shortcut icon"" href=""fav.ico"">")},
+            {"/c.html", System.Text.Encoding.UTF8.GetBytes("<meta charset=""UTF-8""><title>題名</title>")}}
         Using site As New TestSite(pages)
             Dim a As New ClasshtmlInfo(site.Url & "a.html")
             Assert.Equal({"FooBar", "説明です", site.Url & "img/fav.ico"}, {a.title, a.description, a.icon})
             Dim b As New ClasshtmlInfo(site.Url & "d/b.html")
             Assert.Equal({"日本語題", "概要", site.Url & "d/fav.ico"}, {b.title, b.description, b.icon})
+            Assert.Equal("題名", New ClasshtmlInfo(site.Url & "c.html").title)
         End Using
     End Sub
 
