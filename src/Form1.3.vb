@@ -248,15 +248,16 @@ Partial Public Class Form1
                 Dim shurui As ClassMainData.fileShurui
                 shurui = g_mainobject.getShurui(data)
                 ' The mailto prefix lets the shell open the mail program for an address.
+                Dim target As String = data
                 If shurui = ClassMainData.fileShurui.mail Then
-                    data = "mailto:" & data
+                    target = "mailto:" & data
                 End If
                 ' A memo is not started; its picture, kept relative to the pict folder, opens in a
                 ' dialog if the file exists.
                 If shurui = ClassMainData.fileShurui.memo Then
                     m_bigPic(data)
                 Else
-                    System.Diagnostics.Process.Start(data)
+                    System.Diagnostics.Process.Start(target)
                 End If
                 'lastAccessDate更新
                 g_mainobject.setLastAcessdate(data)

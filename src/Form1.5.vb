@@ -519,10 +519,7 @@ Partial Public Class Form1
          If shurui = ClassMainData.fileShurui.memo Then
             m_編集(path)
          Else
-            If shurui = ClassMainData.fileShurui.mail Then
-               path = "mailto:" & path
-            End If
-
+            ' m_開く adds the mailto: prefix itself and records the access date under the path.
             m_開く(path)
          End If
 
@@ -584,10 +581,11 @@ Partial Public Class Form1
          My.Application.DoEvents()
 
          Dim shurui As ClassMainData.fileShurui = g_mainobject.getShurui(_path)
+         Dim target As String = _path
          If shurui = ClassMainData.fileShurui.mail Then
-            _path = "mailto:" & _path
+            target = "mailto:" & _path
          End If
-         System.Diagnostics.Process.Start(_path)
+         System.Diagnostics.Process.Start(target)
          ' The last access date is recorded only if Process.Start did not throw.
          g_mainobject.setLastAcessdate(_path)
       Catch ex As Exception
