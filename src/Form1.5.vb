@@ -272,6 +272,7 @@ Partial Public Class Form1
                Else
                   bm = System.Drawing.Bitmap.FromFile(目的画像パス)
                   bm2 = CreateThumbnailclass.createTh(bm, 128, 128, 0, Color.Gray)
+                  bm.Dispose()
                End If
                ' An existing key is kept as it is, so a changed thumbnail shows only after the
                ' list has been cleared.
@@ -298,6 +299,7 @@ Partial Public Class Form1
                Else
                   bm = System.Drawing.Bitmap.FromFile(目的画像パス)
                   bm2 = CreateThumbnailclass.createTh(bm, 128, 128, 0, Color.Gray)
+                  bm.Dispose()
                End If
 
                If _imageList.Images.ContainsKey(_path) = False Then
@@ -335,7 +337,7 @@ Partial Public Class Form1
                   End If
                End Try
             Else
-               ' In thumbnail mode the key is also g_saveIcon's result rather than the item path.
+               ' In thumbnail mode the key is the item path, since each URL can have its own picture.
                Dim index As String = g_saveIcon(_path)
                Dim bm2 As System.Drawing.Image
                Dim bm As System.Drawing.Image
@@ -350,11 +352,12 @@ Partial Public Class Form1
                Else
                   bm = System.Drawing.Bitmap.FromFile(目的画像パス)
                   bm2 = CreateThumbnailclass.createTh(bm, 128, 128, 0, Color.Gray)
+                  bm.Dispose()
                End If
-               If _imageList.Images.ContainsKey(index) = False Then
-                  _imageList.Images.Add(index, bm2)
+               If _imageList.Images.ContainsKey(_path) = False Then
+                  _imageList.Images.Add(_path, bm2)
                End If
-               m_imageEntry = index
+               m_imageEntry = _path
             End If
 
          Case ClassMainData.fileShurui.mail
@@ -372,6 +375,7 @@ Partial Public Class Form1
                Else
                   bm = System.Drawing.Bitmap.FromFile(目的画像パス)
                   bm2 = CreateThumbnailclass.createTh(bm, 128, 128, 0, Color.Gray)
+                  bm.Dispose()
                End If
 
                If _imageList.Images.ContainsKey(_path) = False Then
@@ -393,6 +397,7 @@ Partial Public Class Form1
                Else
                   bm = System.Drawing.Bitmap.FromFile(目的画像パス)
                   bm2 = CreateThumbnailclass.createTh(bm, 128, 128, 0, Color.Gray)
+                  bm.Dispose()
                End If
 
                If _imageList.Images.ContainsKey(_path) = False Then
