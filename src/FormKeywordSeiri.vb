@@ -501,7 +501,7 @@ Public Class FormKeywordSeiri
         TreeViewKeyword.Focus()
 
         Dim ret As DragDropEffects = _
-          TreeViewKeyword.DoDragDrop(e.Item, DragDropEffects.All)
+          TreeViewKeyword.DoDragDrop(e.Item, DragDropEffects.Move)
 
         If (ret And DragDropEffects.Move) = DragDropEffects.Move Then
             CType(e.Item, TreeNode).Remove()
@@ -513,7 +513,8 @@ Public Class FormKeywordSeiri
 
         If e.Data.GetDataPresent(GetType(TreeNode)) Then
             ' Bit 8 of KeyState is the Ctrl key, so a Ctrl-drag asks for Copy and a plain drag
-            ' asks for Move.
+            ' asks for Move. ItemDrag allows only Move, since a tag has one parent, so a Ctrl-drag
+            ' moves too.
             If (CInt(e.KeyState) And 8) = 8 And _
                (e.AllowedEffect And DragDropEffects.Copy) = _
                 DragDropEffects.Copy Then
