@@ -73,6 +73,9 @@ Public Class CreateThumbnailclass
         g.DrawImage(orig, New PointF(x, y))
 
         Dim newImage As Image = CType(bmp.Clone(), Image)
+        myPen.Dispose()
+        g.Dispose()
+        bmp.Dispose()
 
         Return newImage
     End Function
@@ -106,7 +109,9 @@ Public Class CreateThumbnailclass
                 G2.InterpolationMode = Drawing.Drawing2D.InterpolationMode.NearestNeighbor
         End Select
         ' 背景を塗りつぶす
-        G2.FillRectangle(New SolidBrush(cColor), 0, 0, w, h)
+        Using brush As New SolidBrush(cColor)
+            G2.FillRectangle(brush, 0, 0, w, h)
+        End Using
 
         ' 縮小率を計算する
         Dim scaleW As Double = CDbl(w) / CDbl(image.Width)

@@ -480,6 +480,7 @@ Partial Public Class Form1
             ._title = _title
             ._path = _path
             .ShowDialog()
+            .Dispose()
         End With
         m_filter()
     End Sub

@@ -22,4 +22,11 @@ Public Class FormBigPic
         End If
         Me.PictureBoxMain.Image = loadImage
     End Sub
+
+    Private Sub FormBigPic_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        ' Closing the viewer releases the picture file.
+        If Me.PictureBoxMain.Image IsNot Nothing Then
+            Me.PictureBoxMain.Image.Dispose()
+        End If
+    End Sub
 End Class

@@ -294,10 +294,10 @@ Public Class FormEntry
         Try
             Console.WriteLine(_downUrl)
             'バイナリーファイルをダウンロードする
-            Dim wc As New System.Net.WebClient()
-            'ダウンロード
-            wc.DownloadFile(_downUrl, path)
-            wc.Dispose()
+            Using wc As New System.Net.WebClient()
+                'ダウンロード
+                wc.DownloadFile(_downUrl, path)
+            End Using
 
 
         Catch ex As Exception
@@ -467,7 +467,10 @@ Public Class FormEntry
             .InitialDirectory = System.Environment.GetFolderPath( _
                     Environment.SpecialFolder.MyPictures)
             If .ShowDialog() = Windows.Forms.DialogResult.OK Then
+                ' The picture shown before is disposed, so its file is not kept open.
+                Dim oldImage As System.Drawing.Image = PictureBoxView.Image
                 PictureBoxView.Image = System.Drawing.Image.FromFile(.FileName)
+                If oldImage IsNot Nothing Then oldImage.Dispose()
                 m_viewImage = .FileName
                 ' Saving right away copies the picture into pict and replaces m_viewImage with the
                 ' stored name.
@@ -484,8 +487,9 @@ Public Class FormEntry
         Dim findPath As String = My.Application.Info.DirectoryPath
         findPath += "\pict\" + m_viewImage
 
+        If PictureBoxView.Image IsNot Nothing Then PictureBoxView.Image.Dispose()
         PictureBoxView.Image = Nothing
-        ' Only the reference is cleared. The stored entry changes at the next save.
+        ' The picture file is released. The stored entry changes at the next save.
         m_viewImage = ""
 
     End Sub

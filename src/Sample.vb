@@ -29,6 +29,7 @@ Public Class Sample
         uu = UninstallKey.GetValueNames()
         For Each u In uu
         Next u
+        UninstallKey.Close()
     End Sub
 
 End Class
