@@ -1,3 +1,5 @@
+Imports System.Threading
+
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
@@ -9,6 +11,7 @@ Partial Public Class Form1
     ''' them.
     ''' </summary>
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    'ListViewを使用するための定義　フォームのデザイナでも追加ができる
     Friend WithEvents ListViewView As System.Windows.Forms.ListView
     ''' <summary>
     ''' Despite the ComboBox names, both fields are typed as ToolStripDropDownButton, so they offer
