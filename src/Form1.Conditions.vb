@@ -125,7 +125,7 @@ Partial Public Class Form1
         ToolStripComboBox1.DropDownItems.Add(_all)
 
         ' In display mode 3 the second menu is not rebuilt and keeps its previous items.
-        If My.Settings.hyoujiMode = 3 Or My.Settings.hyoujiMode = 3 Then
+        If My.Settings.hyoujiMode = hyoujiMode.listCompact Then
         Else
             Try
                 ToolStripComboBox2.DropDownItems.Clear()
@@ -321,7 +321,7 @@ Partial Public Class Form1
 
             ' In display modes 1 and 3 the form width follows the label length. For example, 8
             ' characters gives 180 + 8 * 10 = 260.
-            If My.Settings.hyoujiMode = 3 Or My.Settings.hyoujiMode = 1 Then
+            If My.Settings.hyoujiMode = hyoujiMode.listCompact Or My.Settings.hyoujiMode = hyoujiMode.toolCompact Then
                 Dim _len As Integer = _item.Text.Length
                 Me.Width = 180 + _len * 10
             End If

@@ -581,7 +581,7 @@ Partial Public Class Form1
         ' Check marks are cleared above and one is set per mode; mode 3 leaves all unchecked. An
         ' unknown mode only changes those marks.
         Select Case My.Settings.hyoujiMode
-            Case 3
+            Case hyoujiMode.listCompact
                 'タイルシャドウ
                 WindowState = FormWindowState.Normal
                 FormBorderStyle = Windows.Forms.FormBorderStyle.SizableToolWindow
@@ -604,7 +604,7 @@ Partial Public Class Form1
                 Width = 200
                 ListViewView.View = View.LargeIcon
 
-            Case 2
+            Case hyoujiMode.listFull
                 'not使用　フルシャドウ
                 WindowState = FormWindowState.Normal
                 FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
@@ -627,7 +627,7 @@ Partial Public Class Form1
                 TopMost = False
                 ToolStripMenuItemTopmost.Enabled = False
 
-            Case 1
+            Case hyoujiMode.toolCompact
                 'タイルｃ　タグランチャー
                 WindowState = FormWindowState.Normal
                 FormBorderStyle = Windows.Forms.FormBorderStyle.SizableToolWindow
@@ -658,7 +658,7 @@ Partial Public Class Form1
                 ToolStripMenuItemTopmost.Enabled = True
                 TopMost = My.Settings.isTop
 
-            Case 0
+            Case hyoujiMode.toolFull
                 'フルシャドウ
                 WindowState = FormWindowState.Normal
                 FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable

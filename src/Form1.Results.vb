@@ -13,7 +13,7 @@ Partial Public Class Form1
       Dim iconKey As String
       ' hyoujiMode 0 or 1 shows results as drop-down menu entries. Any other value fills the list
       ' view instead.
-      Dim bigimg_flag As Boolean = My.Settings.hyoujiMode = 1 Or My.Settings.hyoujiMode = 0
+      Dim bigimg_flag As Boolean = My.Settings.hyoujiMode = hyoujiMode.toolCompact Or My.Settings.hyoujiMode = hyoujiMode.toolFull
 
       If bigimg_flag = True Then
          ToolStripDropDownButtonList.DropDownItems.Clear()
@@ -236,7 +236,7 @@ Partial Public Class Form1
    Private Function m_imageEntry(ByVal _path As String, ByVal _shurui As ClassMainData.fileShurui, ByVal _imageList As ImageList, ByVal _pictPath As String) As String
       m_imageEntry = ""
       Dim th As Integer = My.Settings.thumbnail
-      Dim bigimg_flag As Boolean = My.Settings.hyoujiMode = 1 Or My.Settings.hyoujiMode = 0
+      Dim bigimg_flag As Boolean = My.Settings.hyoujiMode = hyoujiMode.toolCompact Or My.Settings.hyoujiMode = hyoujiMode.toolFull
 
       Dim 目的画像パス As String
       目的画像パス = My.Application.Info.DirectoryPath & "\pict\" & _pictPath
