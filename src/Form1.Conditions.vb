@@ -69,7 +69,7 @@ Partial Public Class Form1
         Dim _rireki As ToolStripMenuItem
         Dim _all As ToolStripMenuItem
         Try
-            ToolStripComboBox1.DropDownItems.Clear()
+            ToolStripDropDownButtonJouken1.DropDownItems.Clear()
             _none = New ToolStripMenuItem
             With _none
                 .Text = "(なし)"
@@ -78,7 +78,7 @@ Partial Public Class Form1
                 .Tag = 0
                 AddHandler .Click, AddressOf m_menuitemClick
             End With
-            ToolStripComboBox1.DropDownItems.Add(_none)
+            ToolStripDropDownButtonJouken1.DropDownItems.Add(_none)
 
             _direct = New ToolStripMenuItem
             With _direct
@@ -88,7 +88,7 @@ Partial Public Class Form1
                 .Tag = -1
                 AddHandler .Click, AddressOf m_rirekiClick
             End With
-            ToolStripComboBox1.DropDownItems.Add(_direct)
+            ToolStripDropDownButtonJouken1.DropDownItems.Add(_direct)
         Catch ex As Exception
             _errmsg += ex.Message + vbNewLine
         End Try
@@ -97,7 +97,7 @@ Partial Public Class Form1
             ' Errors are collected per tag so one bad entry does not stop the rest. They are shown
             ' together in one message box at the end.
             Try
-                With ToolStripComboBox1
+                With ToolStripDropDownButtonJouken1
                     ' A parentNo of 0 marks a top-level tag. Deeper tags are attached by
                     ' m_joukenSub under their parent.
                     If kvp.Value.parentNo = 0 Then
@@ -122,20 +122,20 @@ Partial Public Class Form1
             .Tag = -2
             AddHandler .Click, AddressOf m_allClick
         End With
-        ToolStripComboBox1.DropDownItems.Add(_all)
+        ToolStripDropDownButtonJouken1.DropDownItems.Add(_all)
 
         ' In display mode 3 the second menu is not rebuilt and keeps its previous items.
         If My.Settings.hyoujiMode = hyoujiMode.listCompact Then
         Else
             Try
-                ToolStripComboBox2.DropDownItems.Clear()
+                ToolStripDropDownButtonJouken2.DropDownItems.Clear()
                 _none = New ToolStripMenuItem
                 With _none
                     .Text = "(なし)"
                     .Tag = 0
                     AddHandler .Click, AddressOf m_menuitem2Click
                 End With
-                ToolStripComboBox2.DropDownItems.Add(_none)
+                ToolStripDropDownButtonJouken2.DropDownItems.Add(_none)
 
                 _rireki = New ToolStripMenuItem
                 With _rireki
@@ -143,14 +143,14 @@ Partial Public Class Form1
                     .Tag = -1
                     AddHandler .Click, AddressOf m_rirekiClick
                 End With
-                ToolStripComboBox2.DropDownItems.Add(_rireki)
+                ToolStripDropDownButtonJouken2.DropDownItems.Add(_rireki)
             Catch ex As Exception
                 _errmsg += ex.Message + vbNewLine
             End Try
 
             For Each kvp As KeyValuePair(Of Integer, ClassKeyword.tagdata) In g_tagObject.list
                 Try
-                    With ToolStripComboBox2
+                    With ToolStripDropDownButtonJouken2
                         If kvp.Value.parentNo = 0 Then
                             Dim _menu As New ToolStripMenuItem
                             _menu = m_dropItemAdd2(kvp.Value)
@@ -172,7 +172,7 @@ Partial Public Class Form1
                 .Tag = -2
                 AddHandler .Click, AddressOf m_allClick
             End With
-            ToolStripComboBox2.DropDownItems.Add(_all)
+            ToolStripDropDownButtonJouken2.DropDownItems.Add(_all)
         End If
 
         If _errmsg <> "" Then
@@ -313,10 +313,10 @@ Partial Public Class Form1
             g_cancelFlag = True
             Dim _item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
 
-            ToolStripComboBox1.Text = _item.Text
-            ToolStripComboBox1.Image = _item.Image
+            ToolStripDropDownButtonJouken1.Text = _item.Text
+            ToolStripDropDownButtonJouken1.Image = _item.Image
             m_jouken1 = CInt(_item.Tag)
-            ToolStripComboBox1.HideDropDown()
+            ToolStripDropDownButtonJouken1.HideDropDown()
             m_filter()
 
             ' In display modes 1 and 3 the form width follows the label length. For example, 8
@@ -335,10 +335,10 @@ Partial Public Class Form1
             g_cancelFlag = True
             Dim _item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
 
-            ToolStripComboBox2.Text = _item.Text
-            ToolStripComboBox2.Image = _item.Image
+            ToolStripDropDownButtonJouken2.Text = _item.Text
+            ToolStripDropDownButtonJouken2.Image = _item.Image
             m_jouken2 = CInt(_item.Tag)
-            ToolStripComboBox2.HideDropDown()
+            ToolStripDropDownButtonJouken2.HideDropDown()
             m_filter()
 
         Catch ex As Exception
@@ -392,12 +392,12 @@ Partial Public Class Form1
     Private Sub m_rirekiClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim _item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-            ToolStripComboBox1.Text = _item.Text
-            ToolStripComboBox1.Image = _item.Image
+            ToolStripDropDownButtonJouken1.Text = _item.Text
+            ToolStripDropDownButtonJouken1.Image = _item.Image
             ' History clears the second menu and the search box so the displayed labels match the
             ' reset conditions.
-            ToolStripComboBox2.Text = "(なし)"
-            ToolStripComboBox2.Image = Nothing
+            ToolStripDropDownButtonJouken2.Text = "(なし)"
+            ToolStripDropDownButtonJouken2.Image = Nothing
             ToolStripTextBoxSearch.Text = ""
             m_jouken1 = -1
             m_jouken2 = 0
@@ -411,11 +411,11 @@ Partial Public Class Form1
 
     Private Sub m_allClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim _item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        ToolStripComboBox1.Text = _item.Text
-        ToolStripComboBox1.Image = _item.Image
+        ToolStripDropDownButtonJouken1.Text = _item.Text
+        ToolStripDropDownButtonJouken1.Image = _item.Image
         ' Showing all clears the second menu and the search box the same way history does.
-        ToolStripComboBox2.Text = "(なし)"
-        ToolStripComboBox2.Image = Nothing
+        ToolStripDropDownButtonJouken2.Text = "(なし)"
+        ToolStripDropDownButtonJouken2.Image = Nothing
         ToolStripTextBoxSearch.Text = ""
         m_jouken1 = -2
         m_jouken2 = 0
@@ -517,13 +517,13 @@ Partial Public Class Form1
         ' While searching, both menus and the search box are locked and only the stop button is
         ' shown. The False branch restores exactly this state.
         If _isSearch = True Then
-            ToolStripComboBox1.Enabled = False
-            ToolStripComboBox2.Enabled = False
+            ToolStripDropDownButtonJouken1.Enabled = False
+            ToolStripDropDownButtonJouken2.Enabled = False
             ToolStripTextBoxSearch.Enabled = False
             ToolStripButtonStop.Visible = True
         Else
-            ToolStripComboBox1.Enabled = True
-            ToolStripComboBox2.Enabled = True
+            ToolStripDropDownButtonJouken1.Enabled = True
+            ToolStripDropDownButtonJouken2.Enabled = True
             ToolStripTextBoxSearch.Enabled = True
             ToolStripButtonStop.Visible = False
         End If

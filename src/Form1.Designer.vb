@@ -30,9 +30,9 @@ Partial Class Form1
         Me.バージョン情報VToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator
         Me.終了XToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem
-        Me.ToolStripComboBox1 = New System.Windows.Forms.ToolStripDropDownButton
+        Me.ToolStripDropDownButtonJouken1 = New System.Windows.Forms.ToolStripDropDownButton
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator
-        Me.ToolStripComboBox2 = New System.Windows.Forms.ToolStripDropDownButton
+        Me.ToolStripDropDownButtonJouken2 = New System.Windows.Forms.ToolStripDropDownButton
         Me.ToolStripTextBoxSearch = New System.Windows.Forms.ToolStripTextBox
         Me.ToolStripButtonStop = New System.Windows.Forms.ToolStripButton
         Me.ToolStripDropDownButtonList = New System.Windows.Forms.ToolStripDropDownButton
@@ -136,7 +136,7 @@ Partial Class Form1
         '
         'ToolStrip1
         '
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripDropDownButtonMenu, Me.ToolStripComboBox1, Me.ToolStripSeparator4, Me.ToolStripComboBox2, Me.ToolStripTextBoxSearch, Me.ToolStripButtonStop, Me.ToolStripDropDownButtonList})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripDropDownButtonMenu, Me.ToolStripDropDownButtonJouken1, Me.ToolStripSeparator4, Me.ToolStripDropDownButtonJouken2, Me.ToolStripTextBoxSearch, Me.ToolStripButtonStop, Me.ToolStripDropDownButtonList})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(800, 25)
@@ -267,22 +267,22 @@ Partial Class Form1
         Me.終了XToolStripMenuItem.Size = New System.Drawing.Size(178, 22)
         Me.終了XToolStripMenuItem.Text = "終了(&X)"
         '
-        'ToolStripComboBox1
+        'ToolStripDropDownButtonJouken1
         '
-        Me.ToolStripComboBox1.Name = "ToolStripComboBox1"
-        Me.ToolStripComboBox1.Size = New System.Drawing.Size(50, 22)
-        Me.ToolStripComboBox1.Text = "(なし)"
+        Me.ToolStripDropDownButtonJouken1.Name = "ToolStripDropDownButtonJouken1"
+        Me.ToolStripDropDownButtonJouken1.Size = New System.Drawing.Size(50, 22)
+        Me.ToolStripDropDownButtonJouken1.Text = "(なし)"
         '
         'ToolStripSeparator4
         '
         Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
         Me.ToolStripSeparator4.Size = New System.Drawing.Size(6, 25)
         '
-        'ToolStripComboBox2
+        'ToolStripDropDownButtonJouken2
         '
-        Me.ToolStripComboBox2.Name = "ToolStripComboBox2"
-        Me.ToolStripComboBox2.Size = New System.Drawing.Size(50, 22)
-        Me.ToolStripComboBox2.Text = "(なし)"
+        Me.ToolStripDropDownButtonJouken2.Name = "ToolStripDropDownButtonJouken2"
+        Me.ToolStripDropDownButtonJouken2.Size = New System.Drawing.Size(50, 22)
+        Me.ToolStripDropDownButtonJouken2.Text = "(なし)"
         '
         'ToolStripTextBoxSearch
         '

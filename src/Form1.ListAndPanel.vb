@@ -598,7 +598,7 @@ Partial Public Class Form1
                 ToolStrip1.Dock = DockStyle.Top
 
                 ToolStripTextBoxSearch.Visible = False
-                ToolStripComboBox2.Visible = False
+                ToolStripDropDownButtonJouken2.Visible = False
                 ToolStripSeparator4.Visible = False
 
                 Width = 200
@@ -620,7 +620,7 @@ Partial Public Class Form1
                 ToolStrip1.Dock = DockStyle.Top
 
                 ToolStripTextBoxSearch.Visible = True
-                ToolStripComboBox2.Visible = True
+                ToolStripDropDownButtonJouken2.Visible = True
                 ToolStripSeparator4.Visible = True
                 Width = 500
                 ListViewView.View = View.LargeIcon
@@ -651,7 +651,7 @@ Partial Public Class Form1
                 PanelBase.Visible = False
 
                 ToolStripTextBoxSearch.Visible = False
-                ToolStripComboBox2.Visible = False
+                ToolStripDropDownButtonJouken2.Visible = False
                 ToolStripSeparator4.Visible = False
                 Width = 200
 
@@ -680,7 +680,7 @@ Partial Public Class Form1
                 PanelBase.Visible = False
 
                 ToolStripTextBoxSearch.Visible = True
-                ToolStripComboBox2.Visible = True
+                ToolStripDropDownButtonJouken2.Visible = True
                 ToolStripSeparator4.Visible = True
                 Width = 500
                 ToolStripMenuItemTopmost.Enabled = True

@@ -346,7 +346,7 @@ Partial Public Class Form1
         m_joukenSet()
     End Sub
 
-    Private Sub ToolStripDropDownButtonMenu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripDropDownButtonMenu.Click, ToolStripDropDownButtonMenu.MouseHover, ToolStripComboBox1.MouseHover, ToolStripComboBox2.Click, ToolStripComboBox2.MouseHover, ToolStripDropDownButtonList.MouseHover, ToolStripDropDownButtonThumbnail.Click
+    Private Sub ToolStripDropDownButtonMenu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripDropDownButtonMenu.Click, ToolStripDropDownButtonMenu.MouseHover, ToolStripDropDownButtonJouken1.MouseHover, ToolStripDropDownButtonJouken2.Click, ToolStripDropDownButtonJouken2.MouseHover, ToolStripDropDownButtonList.MouseHover, ToolStripDropDownButtonThumbnail.Click
         CType(sender, ToolStripDropDownButton).ShowDropDown()
     End Sub
 

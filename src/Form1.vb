@@ -13,12 +13,8 @@ Partial Public Class Form1
     Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
     'ListViewを使用するための定義　フォームのデザイナでも追加ができる
     Friend WithEvents ListViewView As System.Windows.Forms.ListView
-    ''' <summary>
-    ''' Despite the ComboBox names, both fields are typed as ToolStripDropDownButton, so they offer
-    ''' a DropDownItems menu rather than Items or SelectedIndex.
-    ''' </summary>
-    Friend WithEvents ToolStripComboBox1 As System.Windows.Forms.ToolStripDropDownButton
-    Friend WithEvents ToolStripComboBox2 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripDropDownButtonJouken1 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ToolStripDropDownButtonJouken2 As System.Windows.Forms.ToolStripDropDownButton
     Friend WithEvents ImageListList As System.Windows.Forms.ImageList
     Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader

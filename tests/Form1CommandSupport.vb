@@ -50,6 +50,6 @@ Public Module Cmd
     ''' Condition 1 set to (全件) lists every item.
     ''' </summary>
     Public Sub ListAll(ByVal _main As Form1)
-        _main.ToolStripComboBox1.DropDownItems.Cast(Of ToolStripItem)().Last().PerformClick()
+        _main.ToolStripDropDownButtonJouken1.DropDownItems.Cast(Of ToolStripItem)().Last().PerformClick()
     End Sub
 End Module

@@ -123,7 +123,7 @@ Public Class Form1CommandTests
                    Assert.False(infoShown)
                    Assert.Contains(g_tagObject.list.Values, Function(t) t.name = "新規キーワード")
                    Assert.Equal({"仕事", "新規キーワード"}, main.TreeViewKeyword.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
-                   Assert.Contains(main.ToolStripComboBox1.DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text = "新規キーワード")
+                   Assert.Contains(main.ToolStripDropDownButtonJouken1.DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text = "新規キーワード")
                    main.Close()
                End Sub)
     End Sub
@@ -214,7 +214,7 @@ Public Class Form1CommandTests
                    Next
                    Assert.Equal("旅行", g_tagObject.list(3).name)
                    Assert.Equal("旅行", tree.Nodes(2).Text)
-                   Assert.Contains(main.ToolStripComboBox1.DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text = "旅行")
+                   Assert.Contains(main.ToolStripDropDownButtonJouken1.DropDownItems.Cast(Of ToolStripItem), Function(i) i.Text = "旅行")
                    main.Close()
                End Sub)
     End Sub

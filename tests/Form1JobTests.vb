@@ -16,25 +16,25 @@ Public Class Form1JobTests
                    Dim main As Form1 = Data.ShowMain()
                    Dim list As ToolStripDropDownButton = main.ToolStripDropDownButtonList
 
-                   Entry(main.ToolStripComboBox1, "仕事").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken1, "仕事").PerformClick()
                    Assert.Equal({"甲", "丙", "(すべて開く)"}, Texts(list))
-                   Entry(main.ToolStripComboBox2, "趣味").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken2, "趣味").PerformClick()
                    Assert.Equal({"丙", "(すべて開く)"}, Texts(list))
                    main.ToolStripTextBoxSearch.Text = "M0@"
-                   Entry(main.ToolStripComboBox2, "(なし)").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken2, "(なし)").PerformClick()
                    Assert.Equal({"甲", "(すべて開く)"}, Texts(list))
-                   Entry(main.ToolStripComboBox1, "(履歴)").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken1, "(履歴)").PerformClick()
                    Assert.Equal(Enumerable.Range(4, 26).Reverse().Select(Function(i) "品" & i).Concat({"(すべて開く)"}), Texts(list))
-                   Entry(main.ToolStripComboBox1, "(全件)").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken1, "(全件)").PerformClick()
                    Assert.Equal(31, list.DropDownItems.Count)
                    ' the stop button clicked while the list fills
                    main.BeginInvoke(Sub() main.ToolStripButtonStop.PerformClick())
-                   Entry(main.ToolStripComboBox1, "(全件)").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken1, "(全件)").PerformClick()
                    Assert.Empty(list.DropDownItems)
                    Assert.Equal("タグランチャー　前回の検索は中断されました", main.Text)
 
                    ' a keyword lists its items on the first hover, and again on （更新）
-                   Dim keyword As ToolStripMenuItem = Entry(main.ToolStripComboBox1, "仕事", "資料")
+                   Dim keyword As ToolStripMenuItem = Entry(main.ToolStripDropDownButtonJouken1, "仕事", "資料")
                    Cmd.Raise(keyword, "OnMouseHover", EventArgs.Empty)
                    Assert.Equal({"（更新）", "甲", "丙"}, Texts(keyword))
                    g_mainobject.setTag("m1@example.com", 2)
@@ -64,7 +64,7 @@ Public Class Form1JobTests
                                        Data.Item("a@example.com", "便", Kind.mail), Data.Item("アイテム1", "箱", Kind.memo), Data.Item(gone, "消", Kind.file, "_9_")})
                    My.MySettings.Default.hyoujiMode = 2
                    Dim main As Form1 = Data.ShowMain()
-                   Entry(main.ToolStripComboBox1, "(全件)").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken1, "(全件)").PerformClick()
 
                    For Each shown As String() In {({"棚", "フォルダパス"}), ({"網", "URI"}), ({"便", "メールアドレス"}), ({"箱", "アイテムID"}), ({"走", "ファイルパス"})}
                        Click(main, shown(0))
@@ -123,7 +123,7 @@ Public Class Form1JobTests
                    Dim main As Form1 = Data.ShowMain()
                    Dim list As ToolStripDropDownButton = main.ToolStripDropDownButtonList
 
-                   Entry(main.ToolStripComboBox1, "(全件)").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken1, "(全件)").PerformClick()
                    Entry(list, "走").PerformClick()
                    Assert.True(Ran(1))
                    Assert.Equal(Today, g_mainobject.getObject(run).lastAccessDatetime.Date)
@@ -168,7 +168,7 @@ Public Class Form1JobTests
                                      Return True
                                  End Function)
                    Next
-                   Entry(main.ToolStripComboBox1, "趣味").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken1, "趣味").PerformClick()
                    Entry(main.ToolStripDropDownButtonList, "箱", "編集").PerformClick()
                    Assert.Equal("箱 アイテム1 注 趣味", seen)
                    Assert.Equal({"大箱", "(すべて開く)"}, Texts(main.ToolStripDropDownButtonList))
@@ -203,7 +203,7 @@ Public Class Form1JobTests
                                         Data.Item("a@example.com", "便", Kind.mail), Data.Item("アイテム1", "箱", Kind.memo)})
                    Dim main As Form1 = Data.ShowMain()
                    Dim list As ToolStripDropDownButton = main.ToolStripDropDownButtonList
-                   Entry(main.ToolStripComboBox1, "(全件)").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken1, "(全件)").PerformClick()
                    Dim enabled As Func(Of String, Boolean()) = Function(t) {"開く", "保存場所を開く", "コピー"}.Select(Function(c) Entry(list, t, c).Enabled).ToArray()
                    Assert.Equal({True, False, True}, enabled("便"))
                    Assert.Equal({False, False, False}, enabled("箱"))
@@ -261,7 +261,7 @@ Public Class Form1JobTests
                    main.種類の変更ToolStripMenuItem.PerformClick()
                    Assert.Equal(ClassKeyword.shurui.keyword, g_tagObject.getShurui(3))
 
-                   Entry(main.ToolStripComboBox1, "(全件)").PerformClick()
+                   Entry(main.ToolStripDropDownButtonJouken1, "(全件)").PerformClick()
                    Row(main, "乙").Selected = True
                    Row(main, "丙").Selected = True
                    tree.ExpandAll()

@@ -13,10 +13,10 @@ Public Class StartTests
                    Assert.Equal({"仕事", "趣味"}, main.TreeViewKeyword.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
                    Assert.Equal("資料", main.TreeViewKeyword.Nodes(0).Nodes(0).Text)
                    Assert.Equal("k2", main.TreeViewKeyword.Nodes(0).Nodes(0).Tag)
-                   Dim menu1 As List(Of String) = main.ToolStripComboBox1.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList()
+                   Dim menu1 As List(Of String) = main.ToolStripDropDownButtonJouken1.DropDownItems.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToList()
                    Assert.Equal({"(なし)", "(履歴)", "仕事", "趣味", "(全件)"}, menu1)
-                   Assert.Equal("資料", CType(main.ToolStripComboBox1.DropDownItems(2), ToolStripMenuItem).DropDownItems(0).Text)
-                   Assert.Equal(5, main.ToolStripComboBox2.DropDownItems.Count)
+                   Assert.Equal("資料", CType(main.ToolStripDropDownButtonJouken1.DropDownItems(2), ToolStripMenuItem).DropDownItems(0).Text)
+                   Assert.Equal(5, main.ToolStripDropDownButtonJouken2.DropDownItems.Count)
                    Assert.Equal(40, main.Left)
 
                    main.Left = 70
