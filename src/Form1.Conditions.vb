@@ -451,7 +451,7 @@ Partial Public Class Form1
     Private Sub m_update(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim _item As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         Dim _tagno As Integer = CInt(_item.Tag)
-        Dim _submenu As ToolStripMenuItem = DirectCast(DirectCast(sender, ToolStripItem).OwnerItem, ToolStripMenuItem)
+        Dim _submenu As ToolStripMenuItem = DirectCast(_item.OwnerItem, ToolStripMenuItem)
         _submenu.DropDownItems.Clear()
 
         ' The dropdown was just cleared, so the count test always passes here. The parent

@@ -13,9 +13,9 @@ Partial Public Class Form1
       Dim iconKey As String
       ' hyoujiMode 0 or 1 shows results as drop-down menu entries. Any other value fills the list
       ' view instead.
-      Dim bigimg_flag As Boolean = My.Settings.hyoujiMode = hyoujiMode.toolCompact Or My.Settings.hyoujiMode = hyoujiMode.toolFull
+      Dim isToolMode As Boolean = My.Settings.hyoujiMode = hyoujiMode.toolCompact Or My.Settings.hyoujiMode = hyoujiMode.toolFull
 
-      If bigimg_flag = True Then
+      If isToolMode = True Then
          ToolStripDropDownButtonList.DropDownItems.Clear()
       Else
          ListViewView.Items.Clear()
@@ -26,7 +26,7 @@ Partial Public Class Form1
       Dim errMsg As String = ""
       Dim imageList As System.Windows.Forms.ImageList = Nothing
       'ilstアイコンの生成
-      If bigimg_flag = False Then
+      If isToolMode = False Then
          ListViewView.Groups.Clear()
          Dim sortListStr As New List(Of String)
          For Each keyValue As KeyValuePair(Of String, ClassMainData.mainData) In _list
@@ -77,7 +77,7 @@ Partial Public Class Form1
          iconKey = m_imageEntry(path, keyValue.Value.shurui, imageList, keyValue.Value.pict)
          Try
 
-            If bigimg_flag = True Then
+            If isToolMode = True Then
                Dim tool As New ToolStripMenuItem
                With tool
                   .Image = imageList.Images(iconKey)
@@ -126,7 +126,7 @@ Partial Public Class Form1
                ' setting 0 no groups are built and the key stays empty, so the item is left
                ' ungrouped.
                Lviewitem.Group = ListViewView.Groups(dateData)
-               Me._ListViewView.Items.Add(Lviewitem)
+               Me.ListViewView.Items.Add(Lviewitem)
             End If
          Catch ex As Exception
             ' Per-item errors are collected and shown once after the loop, so one bad entry does
@@ -139,7 +139,7 @@ Partial Public Class Form1
          ' leaving the loop.
          If count2 Mod 10 = 0 Then
             If g_cancelFlag = True Then
-               If bigimg_flag = True Then
+               If isToolMode = True Then
                   ToolStripDropDownButtonList.DropDownItems.Clear()
                Else
                   ListViewView.Items.Clear()
@@ -152,7 +152,7 @@ Partial Public Class Form1
 
       If g_cancelFlag = False Then
          'すべて開く
-         If bigimg_flag = True Then
+         If isToolMode = True Then
             ' This entry is added only after an uncancelled search with results. Its empty Tag
             ' makes m_allOpen skip it.
             If count > 0 Then
@@ -236,14 +236,14 @@ Partial Public Class Form1
    Private Function m_imageEntry(ByVal _path As String, ByVal _shurui As ClassMainData.fileShurui, ByVal _imageList As ImageList, ByVal _pictPath As String) As String
       m_imageEntry = ""
       Dim th As Integer = My.Settings.thumbnail
-      Dim bigimg_flag As Boolean = My.Settings.hyoujiMode = hyoujiMode.toolCompact Or My.Settings.hyoujiMode = hyoujiMode.toolFull
+      Dim isToolMode As Boolean = My.Settings.hyoujiMode = hyoujiMode.toolCompact Or My.Settings.hyoujiMode = hyoujiMode.toolFull
 
       Dim 目的画像パス As String
       目的画像パス = My.Application.Info.DirectoryPath & "\pict\" & _pictPath
 
       Select Case _shurui
          Case ClassMainData.fileShurui.file
-            If th = 0 Or bigimg_flag Or _imageList Is ImageListList Then
+            If th = 0 Or isToolMode Or _imageList Is ImageListList Then
                Try
                   ' File icons are keyed by path, so each icon is extracted once per list. If
                   ' extraction throws, for example because the file is missing, the shared blueimg
@@ -283,7 +283,7 @@ Partial Public Class Form1
             End If
          Case ClassMainData.fileShurui.folder
 
-            If th = 0 Or bigimg_flag Or _imageList Is ImageListList Then
+            If th = 0 Or isToolMode Or _imageList Is ImageListList Then
                m_imageEntry = "hyoujun"
                If _imageList.Images.ContainsKey(m_imageEntry) = False Then
                   _imageList.Images.Add(m_imageEntry, My.Resources.Hyoujun)
@@ -309,7 +309,7 @@ Partial Public Class Form1
             End If
 
          Case ClassMainData.fileShurui.url
-            If th = 0 Or bigimg_flag Or _imageList Is ImageListList Then
+            If th = 0 Or isToolMode Or _imageList Is ImageListList Then
                Try
                   ' The key is the icon file returned by g_saveIcon, not the URL, so URLs that
                   ' share one icon file share one entry. If that file is missing or anything
@@ -361,7 +361,7 @@ Partial Public Class Form1
             End If
 
          Case ClassMainData.fileShurui.mail
-            If th = 0 Or bigimg_flag Or _imageList Is ImageListList Then
+            If th = 0 Or isToolMode Or _imageList Is ImageListList Then
                m_imageEntry = "post"
                If _imageList.Images.ContainsKey(m_imageEntry) = False Then
                   _imageList.Images.Add(m_imageEntry, My.Resources.post)
@@ -384,7 +384,7 @@ Partial Public Class Form1
                m_imageEntry = _path
             End If
          Case ClassMainData.fileShurui.memo
-            If th = 0 Or bigimg_flag Or _imageList Is ImageListList Then
+            If th = 0 Or isToolMode Or _imageList Is ImageListList Then
                m_imageEntry = "memo"
                If _imageList.Images.ContainsKey(m_imageEntry) = False Then
                   _imageList.Images.Add(m_imageEntry, My.Resources.treasure)
@@ -417,11 +417,11 @@ Partial Public Class Form1
    ''' </summary>
    Private Sub m_addConfig(ByVal _dropitem As ToolStripDropDownItem, ByVal _shurui As ClassMainData.fileShurui)
 
-      Dim treasureMenu As New ToolStripSeparator
-      Dim Mo As ToolStripMenuItem
+      Dim separator As New ToolStripSeparator
+      Dim openMo As ToolStripMenuItem
 
-      Mo = New ToolStripMenuItem
-      With Mo
+      openMo = New ToolStripMenuItem
+      With openMo
          .Text = "開く"
          .Tag = _dropitem.Tag
          .ToolTipText = _dropitem.Tag & "を開く"
@@ -432,7 +432,7 @@ Partial Public Class Form1
          End If
          AddHandler .Click, AddressOf m_listitemClick
       End With
-      _dropitem.DropDownItems.Add(Mo)
+      _dropitem.DropDownItems.Add(openMo)
 
       Dim hozonMo As New ToolStripMenuItem
       With hozonMo
@@ -448,7 +448,7 @@ Partial Public Class Form1
       End With
       _dropitem.DropDownItems.Add(hozonMo)
 
-      _dropitem.DropDownItems.Add(treasureMenu)
+      _dropitem.DropDownItems.Add(separator)
 
       Dim copyMo As New ToolStripMenuItem
       With copyMo

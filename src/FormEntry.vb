@@ -334,26 +334,26 @@ Public Class FormEntry
         ' Splitting "_3__12_" gives "", "3", "", "12", "". The empty pieces are skipped below.
         tags = Split(tagNo, "_")
 
-        Dim mado As String
-        For Each mado In tags
+        Dim tagid As String
+        For Each tagid In tags
 
             Try
-                If mado <> "" Then
+                If tagid <> "" Then
 
                     Dim imageType As Integer = 0
 
                     ' Image index 0 is used for folder tags and 2 for all others.
-                    If g_tagObject.getShurui(mado) = ClassKeyword.shurui.folder Then
+                    If g_tagObject.getShurui(tagid) = ClassKeyword.shurui.folder Then
                         imageType = 0
                     Else
                         imageType = 2
                     End If
 
                     Dim item As New ListViewItem
-                    item = ListViewKeyword.Items.Add(g_tagObject.getTagName(mado), imageType)
+                    item = ListViewKeyword.Items.Add(g_tagObject.getTagName(tagid), imageType)
 
                     ' SubItems(1) holds the tag id, which m_getNowKeyword and removal read back.
-                    item.SubItems.Add(mado)
+                    item.SubItems.Add(tagid)
 
                 End If
             Catch ex As Exception

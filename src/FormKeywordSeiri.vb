@@ -576,15 +576,15 @@ Public Class FormKeywordSeiri
                 Dim childno As Integer = source.Tag.ToString.Substring(1)
                 Dim parentno As Integer = destination.Tag.ToString.Substring(1)
                 g_tagObject.parentNoChange(childno, parentno)
-                Dim count As TreeNode = CType(source.Clone, TreeNode)
-                destination.Nodes.Add(count)
+                Dim movedNode As TreeNode = CType(source.Clone, TreeNode)
+                destination.Nodes.Add(movedNode)
                 destination.Expand()
-                tv.SelectedNode = count
+                tv.SelectedNode = movedNode
             ElseIf destination Is Nothing Then
                 g_tagObject.parentNoChange(CInt(source.Tag.ToString.Substring(1)), 0)
-                Dim count As TreeNode = CType(source.Clone, TreeNode)
-                TreeViewKeyword.Nodes.Add(count)
-                tv.SelectedNode = count
+                Dim movedNode As TreeNode = CType(source.Clone, TreeNode)
+                TreeViewKeyword.Nodes.Add(movedNode)
+                tv.SelectedNode = movedNode
             Else
                 e.Effect = DragDropEffects.None
             End If
