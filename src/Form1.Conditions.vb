@@ -101,7 +101,7 @@ Partial Public Class Form1
                     ' A parentNo of 0 marks a top-level tag. Deeper tags are attached by
                     ' m_joukenSub under their parent.
                     If kvp.Value.parentNo = 0 Then
-                        Dim _menu As New ToolStripMenuItem
+                        Dim _menu As ToolStripMenuItem
                         _menu = m_dropItemAdd(kvp.Value)
                         .DropDownItems.Add(_menu)
 
@@ -152,7 +152,7 @@ Partial Public Class Form1
                 Try
                     With ToolStripDropDownButtonJouken2
                         If kvp.Value.parentNo = 0 Then
-                            Dim _menu As New ToolStripMenuItem
+                            Dim _menu As ToolStripMenuItem
                             _menu = m_dropItemAdd2(kvp.Value)
                             .DropDownItems.Add(_menu)
 
@@ -196,7 +196,6 @@ Partial Public Class Form1
                         ' it become children, and the recursion nests to any depth while each
                         ' level rescans the whole tag list.
                         If kvp.Value.parentNo = _parentitem.Tag Then
-                            _item = New ToolStripMenuItem
                             _item = m_dropItemAdd(kvp.Value)
                             .DropDownItems.Add(_item)
 
@@ -229,7 +228,6 @@ Partial Public Class Form1
                     With _parentitem
 
                         If kvp.Value.parentNo = _parentitem.Tag Then
-                            _item = New ToolStripMenuItem
                             _item = m_dropItemAdd2(kvp.Value)
                             .DropDownItems.Add(_item)
 

@@ -143,7 +143,7 @@ Partial Public Class Form1
         For Each item In g_tagObject.list
             Try
                 If item.Value.parentNo = 0 Then
-                    Dim node As New TreeNode
+                    Dim node As TreeNode
                     node = m_tagTreeAdd(item.Value)
                     m_subNode(node, item.Key)
                 End If
@@ -163,7 +163,7 @@ Partial Public Class Form1
         For Each item In g_tagObject.list
             Try
                 If item.Value.parentNo = _id Then
-                    Dim node As New TreeNode
+                    Dim node As TreeNode
                     node = m_tagTreeAdd(item.Value, _parentNode)
                     m_subNode(node, item.Key)
                 End If
@@ -227,7 +227,7 @@ Partial Public Class Form1
                         'キーワード(タグ)
                         iconindex = 2
                     End If
-                    Dim item As New ListViewItem
+                    Dim item As ListViewItem
                     item = ListViewTag.Items.Add(g_tagObject.getTagName(CInt(itemid)), iconindex)
                     item.SubItems.Add(itemid)
                 End If

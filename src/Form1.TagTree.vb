@@ -117,7 +117,7 @@ Partial Public Class Form1
             ' The tag is stored before its tree node exists, so the node is built from saved data.
             g_tagObject.setData(newTag)
 
-            Dim tn As New TreeNode
+            Dim tn As TreeNode
             ' TreeNode.BeginEdit throws unless LabelEdit is on, so it must be set before editing
             ' starts.
             TreeViewKeyword.LabelEdit = True
@@ -150,7 +150,7 @@ Partial Public Class Form1
             newTag.shurui = ClassKeyword.shurui.folder
             g_tagObject.setData(newTag)
             TreeViewKeyword.LabelEdit = True
-            Dim tn As New TreeNode
+            Dim tn As TreeNode
             tn = m_tagTreeAdd(newTag, m_lastSelectTag)
             TreeViewKeyword.SelectedNode = tn
             tn.BeginEdit()

@@ -349,7 +349,7 @@ Public Class FormEntry
                         imageType = 2
                     End If
 
-                    Dim item As New ListViewItem
+                    Dim item As ListViewItem
                     item = ListViewKeyword.Items.Add(g_tagObject.getTagName(tagid), imageType)
 
                     ' SubItems(1) holds the tag id, which m_getNowKeyword and removal read back.

@@ -53,7 +53,7 @@ Public Class FormKeywordSeiri
         For Each Item In g_tagObject.list
             Try
                 If Item.Value.parentNo = 0 Then
-                    Dim parentBode As New TreeNode
+                    Dim parentBode As TreeNode
                     parentBode = m_tagTreeAdd(Item.Value)
                     m_subNode(parentBode, Item.Key)
 
@@ -71,7 +71,7 @@ Public Class FormKeywordSeiri
         For Each Item In g_tagObject.list
             Try
                 If Item.Value.parentNo = _id Then
-                    Dim addNode As New TreeNode
+                    Dim addNode As TreeNode
                     addNode = m_tagTreeAdd(Item.Value, _parentNode)
                     m_subNode(addNode, Item.Key)
 
@@ -147,7 +147,7 @@ Public Class FormKeywordSeiri
                         tagshurui = 2
                     End If
 
-                    Dim AddText As New ListViewItem
+                    Dim AddText As ListViewItem
                     AddText = ListViewKeyword.Items.Add(g_tagObject.getTagName(s), tagshurui)
                     ' Sub-item 1 keeps the id; the list's delete menu reads it back from here.
                     AddText.SubItems.Add(s)
@@ -315,7 +315,7 @@ Public Class FormKeywordSeiri
 
             g_tagObject.setData(tag)
 
-            Dim newNode As New TreeNode
+            Dim newNode As TreeNode
             ' BeginEdit needs LabelEdit to be True; AfterLabelEdit turns it off again.
             TreeViewKeyword.LabelEdit = True
             newNode = m_tagTreeAdd(tag, m_lastSelectNode)
@@ -350,7 +350,7 @@ Public Class FormKeywordSeiri
 
             g_tagObject.setData(tag)
             TreeViewKeyword.LabelEdit = True
-            Dim newNode As New TreeNode
+            Dim newNode As TreeNode
             newNode = m_tagTreeAdd(tag, m_lastSelectNode)
             TreeViewKeyword.SelectedNode = newNode
             newNode.BeginEdit()
